@@ -14,8 +14,8 @@ Module basComm
     ''' Both paths are read once, when the module is first touched. An exception in basFile at that
     ''' point fails every member of this module, not just these two fields.
     ''' </summary>
-    Public pPath2NasubyAppSettingDataRoute As String = basFile.pGetPath2NasubyAppSettingExeRoute
-    Public pPath2NasubyComm As String = basFile.pGetPath2Nasuby + "\aldafenComm"
+    Public pPath2NasubyAppSettingDataRoute As String = basFile.pGetPath2GalratecAppSettingExeRoute
+    Public pPath2NasubyComm As String = basFile.pGetPath2Galratec + "\aldafenComm"
 
     '★ADOコネクション取得のための構造体
     Structure pinfDbSetting

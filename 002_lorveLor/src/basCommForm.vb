@@ -1171,7 +1171,7 @@ PP_EXIT:
         Dim intPos As Integer = 0
         Dim dblIn As Double = 0.0
 
-        Dim strPath As String = pGetPath2NasubyAppSettingExeRoute()
+        Dim strPath As String = pGetPath2GalratecAppSettingExeRoute()
         Dim strItem As String
         Dim strFile As String = ""
         Dim strUName As String = pIn2String(objF.Tag, False, "", False)
@@ -1181,7 +1181,7 @@ PP_EXIT:
         Dim sw As StreamWriter
 
         If Not bolPathExe Then
-            strPath = pGetPath2NasubyAppSettingExeRoute()
+            strPath = pGetPath2GalratecAppSettingExeRoute()
         Else
             strPath = pGetPath2Exe()
         End If

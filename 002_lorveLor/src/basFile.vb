@@ -1156,7 +1156,7 @@ Module basFile
                           Optional ByVal strExtend As String = "", _
                           Optional ByVal bolSaiki As Boolean = False, _
                           Optional ByVal bolWaitMode As Boolean = True, _
-                          Optional ByVal lblMessage = Nothing, _
+                          Optional ByVal lblMessage As Object = Nothing, _
                           Optional ByVal datWhere As DateTime = Nothing, Optional ByRef rMsg As String = "") As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -1234,7 +1234,7 @@ Module basFile
                           Optional ByRef rTimeSecond As Double = 0,
                           Optional ByVal bolSubFolder As Boolean = False,
                           Optional ByVal strExtend As String = "", Optional ByVal bolSaiki As Boolean = False, Optional ByVal bolWaitMode As Boolean = True,
-                          Optional ByVal lblMessage = Nothing, Optional ByVal datWhere As DateTime = Nothing,
+                          Optional ByVal lblMessage As Object = Nothing, Optional ByVal datWhere As DateTime = Nothing,
                           Optional ByRef rMsg As String = "") As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -1327,7 +1327,7 @@ Module basFile
                           Optional ByRef rTimeSecond As Double = 0,
                           Optional ByVal bolSubFolder As Boolean = False,
                           Optional ByVal strExtend As String = "", Optional ByVal bolSaiki As Boolean = False, Optional ByVal bolWaitMode As Boolean = True,
-                          Optional ByVal lblMessage = Nothing, Optional ByVal datWhere As DateTime = Nothing,
+                          Optional ByVal lblMessage As Object = Nothing, Optional ByVal datWhere As DateTime = Nothing,
                           Optional ByRef rMsg As String = "") As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -1423,7 +1423,7 @@ Module basFile
                           Optional ByRef rTimeSecond As Double = 0,
                           Optional ByVal bolSubFolder As Boolean = False,
                           Optional ByVal strExtend As String = "", Optional ByVal bolSaiki As Boolean = False, Optional ByVal bolWaitMode As Boolean = True,
-                          Optional ByVal lblMessage = Nothing, Optional ByVal datWhere As DateTime = Nothing,
+                          Optional ByVal lblMessage As Object = Nothing, Optional ByVal datWhere As DateTime = Nothing,
                           Optional ByRef rMsg As String = "") As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -1508,7 +1508,7 @@ Module basFile
                         Optional ByRef rTimeSecond As Double = 0,
                         Optional ByVal bolSubFolder As Boolean = False,
                         Optional ByVal strExtend As String = "", Optional ByVal bolSaiki As Boolean = False, Optional ByVal bolWaitMode As Boolean = True,
-                        Optional ByVal lblMessage = Nothing, Optional ByVal datWhere As DateTime = Nothing,
+                        Optional ByVal lblMessage As Object = Nothing, Optional ByVal datWhere As DateTime = Nothing,
                         Optional ByRef rMsg As String = "") As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -1603,7 +1603,7 @@ Module basFile
                                   Optional ByVal strExtend As String = "",
                                   Optional ByVal bolSaiki As Boolean = False,
                                   Optional ByVal bolWaitMode As Boolean = True,
-                                  Optional ByVal lblMessage = Nothing,
+                                  Optional ByVal lblMessage As Object = Nothing,
                                   Optional ByVal datWhere As DateTime = Nothing) As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -1668,7 +1668,7 @@ Module basFile
                                   Optional ByVal strExtend As String = "",
                                   Optional ByVal bolSaiki As Boolean = False,
                                   Optional ByVal bolWaitMode As Boolean = True,
-                                  Optional ByVal lblMessage = Nothing,
+                                  Optional ByVal lblMessage As Object = Nothing,
                                   Optional ByVal datWhere As DateTime = Nothing) As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim strExtends() As String = Nothing
@@ -1776,7 +1776,7 @@ Module basFile
                                   Optional ByVal strExtend As String = "",
                                   Optional ByVal bolSaiki As Boolean = False,
                                   Optional ByVal bolWaitMode As Boolean = True,
-                                  Optional ByVal lblMessage = Nothing,
+                                  Optional ByVal lblMessage As Object = Nothing,
                                   Optional ByVal datWhere As DateTime = Nothing) As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -1933,7 +1933,7 @@ Module basFile
                                   Optional ByVal strExtend As String = "",
                                   Optional ByVal bolSaiki As Boolean = False,
                                   Optional ByVal bolWaitMode As Boolean = True,
-                                  Optional ByVal lblMessage = Nothing,
+                                  Optional ByVal lblMessage As Object = Nothing,
                                   Optional ByVal datWhere As DateTime = Nothing) As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim i As Integer = 0
@@ -2128,7 +2128,7 @@ Module basFile
                             Optional ByVal strExtend As String = "",
                             Optional ByVal bolSaiki As Boolean = False,
                             Optional ByVal bolWaitMode As Boolean = True,
-                            Optional ByVal lblMessage = Nothing,
+                            Optional ByVal lblMessage As Object = Nothing,
                             Optional ByVal datWhere As DateTime = Nothing) As eRetCode
     Dim strFile As String = ""
     Dim i As Integer = 0
@@ -2361,7 +2361,7 @@ Module basFile
                             Optional ByVal strExtend As String = "",
                             Optional ByVal bolSaiki As Boolean = False,
                             Optional ByVal bolWaitMode As Boolean = True,
-                            Optional ByVal lblMessage = Nothing,
+                            Optional ByVal lblMessage As Object = Nothing,
                             Optional ByVal datWhere As DateTime = Nothing) As eRetCode
     Dim pRetVal As eRetCode = eRetCode.failed
     Dim strFile As String = ""
@@ -2535,7 +2535,7 @@ Module basFile
                             Optional ByVal bolSubFolder As Boolean = False, _
                             Optional ByVal strMatchFile As String = "",
                             Optional ByVal bolSaiki As Boolean = False, Optional ByVal bolWaitMode As Boolean = True,
-                            Optional ByVal lblMessage = Nothing, Optional ByVal datWhere As DateTime = Nothing) As eRetCode
+                            Optional ByVal lblMessage As Object = Nothing, Optional ByVal datWhere As DateTime = Nothing) As eRetCode
     Dim strFile As String = ""
     Dim i As Integer = 0
     Dim a As Integer = 0
@@ -2742,7 +2742,7 @@ Module basFile
   Public Function pGetIniFileNameFull() As String
     Dim strfile As String
     Dim strPath As String = ""
-    strPath = basComm.pPath2GalratecAppSettingDataRoute
+    strPath = basComm.pPath2NasubyAppSettingDataRoute
     ' The INI file is "<route name>.ini" in the settings route folder, and the folder is created
     ' before the path is returned.
     strfile = pGetApp2RouteExecuteName() & ".ini"

@@ -52,7 +52,7 @@ namespace lantaNex
                 Console.WriteLine("MAC:" + strMAC);
                 N=1;
                 do{
-                    pWakeUp(strMAC);
+                    pWakeUp(strMAC, My.MySettings.Default.WakeUpNetwork);
                     Console.WriteLine("WakeUp Send Count:" + N.ToString());
                     Thread.Sleep(500);
                     N=checked(N + 1);

@@ -13,5 +13,16 @@ namespace lantaNex.My
                 return defaultInstance;
             }
         }
+
+        [global::System.Configuration.ApplicationScopedSettingAttribute()]
+        [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+        [global::System.Configuration.DefaultSettingValueAttribute("255.255.255.255")]
+        public string WakeUpNetwork
+        {
+            get
+            {
+                return ((string)(this["WakeUpNetwork"]));
+            }
+        }
     }
 }

@@ -1,0 +1,10 @@
+#!/usr/bin/env bash
+# Builds the solution and runs every test project under Mono, inside Xvfb, with stubs/bin first on PATH.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+dotnet build aldafen.sln
+export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH"
+runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+xvfb-run -a mono "$runner" tests/*/bin/Debug/net48/*.Tests.dll -noshadow | tee /tmp/xunit.out
+awk '/Total:/ { gsub(",", ""); for (i = 1; i <= NF; i++) { if ($i == "Total:") t += $(i+1); if ($i == "Errors:" || $i == "Failed:") f += $(i+1) } }
+     END { print t - f " passed, " f " failed"; exit (t == 0 || f > 0) }' /tmp/xunit.out
