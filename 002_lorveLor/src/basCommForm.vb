@@ -1196,12 +1196,12 @@ PP_EXIT:
         ' File name examples for a form named frmMain: "frmMain_frm.ini"; with a Tag of "A" and
         ' bolSetTagName, "frmMain_A_frm.ini"; with bolFileUserNameAdd, "frmMain_<user>__frm.ini".
         If Not bolSetTagName Then
-            strFile = strPath & "\" & objF.Name & strFN & "_frm.ini"
+            strFile = pAdd_PathFile(strPath, objF.Name & strFN & "_frm.ini")
         Else
             If strUName.Length = 0 Then
-                strFile = strPath & "\" & objF.Name & strFN & "_frm.ini"
+                strFile = pAdd_PathFile(strPath, objF.Name & strFN & "_frm.ini")
             Else
-                strFile = strPath & "\" & objF.Name & strFN & "_" & strUName & "_frm.ini"
+                strFile = pAdd_PathFile(strPath, objF.Name & strFN & "_" & strUName & "_frm.ini")
             End If
 
         End If

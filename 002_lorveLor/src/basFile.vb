@@ -431,10 +431,11 @@ Module basFile
     Dim strWork As String = ""
     strWork = Right(strPath, 1)
     ' "C:\app" and "C:\app\" with "x" both give "C:\app\x". An empty strPath gives "\x".
-    If strWork = "\" Then
+    ' The separator is the system's own, "\" on Windows, so the path also works under Mono.
+    If strWork = IO.Path.DirectorySeparatorChar Then
       Return strPath & strFile
     Else
-      Return strPath & "\" & strFile
+      Return strPath & IO.Path.DirectorySeparatorChar & strFile
     End If
   End Function
 
@@ -538,6 +539,22 @@ Module basFile
     Dim strLink As String = System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), strShotCutNameJPN & ".lnk")
     retCode = pChk_File(strLink)
     Return retCode
+  End Function
+
+  Public Function pCreatorShortcut(ByVal strShotCutNameJPN As String) As basComm.eRetCode
+    ' Creates "<Desktop>\<name>.lnk" to this exe, the link that pChk_ShortcutMyApp looks for.
+    Dim strLink As String = System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), strShotCutNameJPN & ".lnk")
+    Try
+      Dim objWSH = CreateObject("WScript.Shell")
+      Dim objSC = objWSH.CreateShortcut(strLink)
+      objSC.Description = strShotCutNameJPN
+      objSC.TargetPath = System.Windows.Forms.Application.ExecutablePath
+      objSC.Save()
+      Return eRetCode.ok
+    Catch ex As Exception
+      MsgBox("ショートカットの作成に失敗しました." & vbCrLf & " " & ex.Message, MsgBoxStyle.Critical, "確認")
+      Return eRetCode.failed
+    End Try
   End Function
 
   Public Sub pCreateFolder(ByVal strFolder As String)
@@ -674,7 +691,7 @@ Module basFile
     Dim strPath As String = ""
     Dim strErrMsg As String = ""
     ' On a creation failure a message is shown, but the path is still returned.
-    strPath = pGetPath2AppData() & "\Galratec"
+    strPath = pAdd_PathFile(pGetPath2AppData(), "Galratec")
     If System.IO.Directory.Exists(strPath) = False Then
       Try
         System.IO.Directory.CreateDirectory(strPath)
@@ -691,7 +708,7 @@ Module basFile
   Public Function pGetPath2GalratecAppSettingExeRoute() As String
     ' Per-user path "<AppData>\Galratec\<exe name without extension>". It is created on every
     ' call, and creation errors are ignored.
-    Dim strPath As String = pGetPath2AppData() & "\Galratec\" + pGetApp2RouteExecuteName()
+    Dim strPath As String = pAdd_PathFile(pAdd_PathFile(pGetPath2AppData(), "Galratec"), pGetApp2RouteExecuteName())
     pCreatePath(strPath)
     Return strPath
   End Function

@@ -182,6 +182,7 @@ Public Class frmMain
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
 
         If mbolEvents Then Exit Sub
+        If ChkFrom() = eRetCode.failed Then Exit Sub
         mbolEvents = True
         mbolSaveEvents = True
 

@@ -33,11 +33,18 @@ namespace lantaNex.Tests
                 StandardOutputEncoding = Encoding.UTF8
             };
             psi.EnvironmentVariables["LANG"] = "C.UTF-8";
-            using (var p = Process.Start(psi))
+            try
             {
-                string output = p.StandardOutput.ReadToEnd();
-                p.WaitForExit();
-                return output;
+                using (var p = Process.Start(psi))
+                {
+                    string output = p.StandardOutput.ReadToEnd();
+                    p.WaitForExit();
+                    return output;
+                }
+            }
+            finally
+            {
+                Directory.Delete(dir, true);
             }
         }
 
