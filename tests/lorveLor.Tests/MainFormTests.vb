@@ -90,6 +90,18 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub HostFileKeysAreReadInAnyOrderAndOtherLinesIgnored()
+        File.WriteAllLines(HostFile("any"), {"# SRV0", "IPADDRESS" & KEY & "127.0.0.7", "OTHER" & KEY & "1", "VNC" & KEY & "true",
+                                             "HOST_NAME" & KEY & "SRV7", "PLACE_NAME:KOBE", "PLACE_NAME" & KEY & "KOBE"})
+        Dim frm = OpenMain()
+        Assert.Equal({"KOBE"}, Column(frm, 1))
+        Assert.Equal({"SRV7"}, Column(frm, 2))
+        Assert.Equal({pMSG_MARK_OK}, Column(frm, 3))
+        Assert.Equal({"127.0.0.7"}, Column(frm, 4))
+        Assert.Equal({"0"}, Column(frm, 6))
+    End Sub
+
+    <Fact>
     Public Sub PlaceFilterShowsThatPlaceAndSearchReloadsAll()
         Dim frm = OpenWithHosts()
         frm.cmbPlaceWhere.Text = "TOKYO"
