@@ -8,7 +8,7 @@ Module basPcMoniter
 
         pGetSaveColor = eRetCode.failed
 
-        Dim mv_PathFile As String = pGetPath2Nasuby() & "\" & pGetApp2RouteName()
+        Dim mv_PathFile As String = pGetPath2Galratec() & "\" & pGetApp2RouteName()
 
         Dim strFile As String = "color_Setting_" & pGetUserName() & ".ini"
         Dim strFSV As String = ""
