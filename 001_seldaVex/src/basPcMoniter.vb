@@ -8,7 +8,7 @@ Module basPcMoniter
 
         pGetSaveColor = eRetCode.failed
 
-        Dim mv_PathFile As String = pGetPath2Galratec() & "\" & pGetApp2RouteName()
+        Dim mv_PathFile As String = pAdd_PathFile(pGetPath2Galratec(), pGetApp2RouteName())
 
         Dim strFile As String = "color_Setting_" & pGetUserName() & ".ini"
         Dim strFSV As String = ""
@@ -27,7 +27,7 @@ Module basPcMoniter
 
         pCreatePath(mv_PathFile)
 
-        strFile = mv_PathFile & "\" & strFile
+        strFile = pAdd_PathFile(mv_PathFile, strFile)
 
         If eGetSave = eGetSave.eGet Then
             If Not (System.IO.File.Exists(strFile)) Then

@@ -2065,7 +2065,7 @@ L01:
 
     Private Sub GetSaveFormControlSetting(eGetSave As basComm.eGetSave)
         Dim intRes As basComm.eRetCode = basComm.eRetCode.failed
-        Dim strPath As String = basFile.pGetPath2Galratec & "\" & basFile.pGetApp2RouteName()
+        Dim strPath As String = basFile.pAdd_PathFile(basFile.pGetPath2Galratec, basFile.pGetApp2RouteName())
         ' One settings file per form name and per logged-on user.
         Dim strFileName As String = Me.Name & "_" & basComm.pGetUserName & "_Setting.ini"
         Dim strId As String = ""
@@ -2082,7 +2082,7 @@ L01:
         basFile.pCreatePath(strPath)
 
 
-        strFileName = strPath & "\" & strFileName
+        strFileName = basFile.pAdd_PathFile(strPath, strFileName)
         '=================================================
         If eGetSave = basComm.eGetSave.eGet Then
 

@@ -1,12 +1,13 @@
 ' Drives the program's forms as a user would: raises their events, answers their dialogs, and
-' gives each test a fresh current directory (the program keeps its Setting folder under it).
+' gives each test a fresh current directory (the programs keep their Setting folders under it).
+' Shared by the test projects of both VB programs.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public MustInherit Class FormTest
     Implements IDisposable
 
     Protected Const Hidden As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-    Protected ReadOnly TestDir As String = Path.Combine(Path.GetTempPath(), "lorveLor" & Guid.NewGuid().ToString("N"))
+    Protected ReadOnly TestDir As String = Path.Combine(Path.GetTempPath(), "formtest" & Guid.NewGuid().ToString("N"))
     Protected ReadOnly StubsLog As String = Path.Combine(TestDir, "stubs.log")
 
     Protected Sub New()
@@ -15,11 +16,10 @@ Public MustInherit Class FormTest
         Environment.SetEnvironmentVariable("STUBS_LOG", StubsLog)
     End Sub
 
-    ''' <summary>The main form as the program's start creates it, shown.</summary>
-    Protected Function OpenMain() As frmMain
-        Dim app As New Global.lorveLor.My.MyApplication()
+    ''' <summary>The main form as the program's start (its My.MyApplication) creates it, shown.</summary>
+    Protected Shared Function OpenForm(ByVal app As ApplicationServices.WindowsFormsApplicationBase) As Form
         app.GetType().GetMethod("OnCreateMainForm", Hidden).Invoke(app, Nothing)
-        Dim frm As frmMain = app.GetType().GetProperty("MainForm", Hidden).GetValue(app)
+        Dim frm As Form = app.GetType().GetProperty("MainForm", Hidden).GetValue(app)
         frm.Show()
         Settle()
         Return frm
@@ -41,10 +41,11 @@ Public MustInherit Class FormTest
 
     ''' <summary>
     ''' Runs the action; every message box that opens meanwhile is answered with the given result
-    ''' and its text collected; any other modal form is handed to onForm.
+    ''' and its text collected; any other modal form is handed once to onForm.
     ''' </summary>
     Protected Shared Function WithDialogs(ByVal action As Action, ByVal answer As DialogResult, Optional ByVal onForm As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
+        Dim handed As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick,
             Sub()
@@ -54,8 +55,9 @@ Public MustInherit Class FormTest
                     If fldText IsNot Nothing Then
                         texts.Add(fldText.GetValue(frm))
                         frm.DialogResult = answer
-                    ElseIf onForm IsNot Nothing Then
-                        onForm(frm)
+                    ElseIf onForm IsNot Nothing AndAlso handed.Add(frm) Then
+                        ' Posted, not run here, so that a message box it opens is answered too.
+                        frm.BeginInvoke(onForm, frm)
                     End If
                 Next
             End Sub

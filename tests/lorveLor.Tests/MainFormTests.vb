@@ -4,6 +4,10 @@ Public Class MainFormTests
 
     Private Const KEY As String = "_@:@_:"
 
+    Private Shared Function OpenMain() As frmMain
+        Return OpenForm(New Global.lorveLor.My.MyApplication())
+    End Function
+
     Private Shared Function HostFile(ByVal strHost As String) As String
         Return Path.Combine(pGetPathAppPathSetting(), strHost & "_ServerHostInfo.txt")
     End Function
