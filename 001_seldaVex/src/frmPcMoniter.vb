@@ -2542,7 +2542,7 @@ L01:
                 '---------------------------------------      
                 For intI = 0 To infFolders.Length - 1
 
-                    strYYYYMM = basFile.pGetFilePathName2LastPathNameNet(infFolders(intI))
+                    strYYYYMM = basFile.pGetFilePathName2FileNameNet(infFolders(intI))
                     lngDayOrg = CLng(basComm.pIn2Number(strYYYYMM))
 
                     ' Folder names that do not parse to a number are skipped, never deleted.
