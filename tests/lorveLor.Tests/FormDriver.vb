@@ -76,6 +76,16 @@ Public MustInherit Class FormTest
         Return File.ReadAllLines(StubsLog)
     End Function
 
+    ''' <summary>The call that a stubs/bin program recorded, once it has, or Nothing after a wait.</summary>
+    Protected Function WaitForCall(ByVal strProgram As String) As String
+        For i As Integer = 1 To 100
+            Dim strLine = StubCalls().FirstOrDefault(Function(l) l.StartsWith(strProgram & " ") OrElse l = strProgram)
+            If strLine IsNot Nothing Then Return strLine
+            Threading.Thread.Sleep(50)
+        Next
+        Return Nothing
+    End Function
+
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             frm.Close()

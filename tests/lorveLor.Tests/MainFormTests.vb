@@ -42,14 +42,6 @@ Public Class MainFormTests
         Raise(ctrl, "Click")
     End Sub
 
-    Private Function WaitForCall(ByVal strProgram As String) As String
-        For i As Integer = 1 To 100
-            Dim strLine = StubCalls().FirstOrDefault(Function(l) l.StartsWith(strProgram & " "))
-            If strLine IsNot Nothing Then Return strLine
-            Threading.Thread.Sleep(50)
-        Next
-        Return Nothing
-    End Function
 
     Private Function OpenWithHosts() As frmMain
         WriteHost("SRV2", "TOKYO", "127.0.0.2", "admin", "pa ss", False, 1280, 800)

@@ -33,14 +33,6 @@ Public Class PcMoniterTests
         GetType(frmPcMoniter).GetField(strName, Hidden).SetValue(frm, value)
     End Sub
 
-    Private Function WaitForCall(ByVal strProgram As String) As String
-        For i As Integer = 1 To 100
-            Dim strLine = StubCalls().FirstOrDefault(Function(l) l.StartsWith(strProgram & " ") OrElse l = strProgram)
-            If strLine IsNot Nothing Then Return strLine
-            Threading.Thread.Sleep(50)
-        Next
-        Return Nothing
-    End Function
 
     <Fact>
     Public Sub StartShowsThePcAndItsSavedSettings()
@@ -60,6 +52,18 @@ Public Class PcMoniterTests
         Assert.NotNull(frm.PicG.Image)
         Assert.Equal({"10", "R", "45"}, {frm.CmdLogOutTime.Text, frm.CmdLogOut.Text, frm.txtLogIntervalMin.Text})
         Assert.True(frm.chkUSB.Checked)
+    End Sub
+
+    <Theory>
+    <InlineData("TXT_INTERVAL_MIN:0", "60", "99")>
+    <InlineData("TXT_INTERVAL_MIN:181", "180", "99")>
+    <InlineData("TXT_DEL_NUM:0", "5", "99")>
+    <InlineData("TXT_DEL_NUM:101", "5", "99")>
+    <InlineData("TXT_DEL_NUM:30", "5", "30")>
+    Public Sub SavedIntervalAndDaysAreKeptInRange(ByVal strLine As String, ByVal strInterval As String, ByVal strDays As String)
+        WriteSetting(strLine)
+        Dim frm = OpenMain()
+        Assert.Equal({strInterval, strDays}, {frm.txtLogIntervalMin.Text, frm.txtDelNumDay.Text})
     End Sub
 
     <Fact>
