@@ -5,7 +5,7 @@ cd "$(dirname "$0")/.."
 dotnet build aldafen.sln
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 # A home of their own: the programs' AppData, Desktop and Mono's registry stay out of the real one.
-export HOME="$(mktemp -d)" MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" ComSpec="$PWD/stubs/bin/cmd.exe"
+export HOME="$(mktemp -d)" MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" ComSpec="$PWD/stubs/bin/cmd.exe" FONTCONFIG_FILE="$PWD/stubs/fonts.conf"
 # The Run key that every Windows machine has, in Mono's stand-in registry.
 mkdir -p "$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run"
 xvfb-run -a mono "$runner" tests/*/bin/Debug/net48/*.Tests.dll -noshadow | tee /tmp/xunit.out

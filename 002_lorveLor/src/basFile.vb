@@ -384,6 +384,9 @@ Module basFile
       Else
         strPath = "\\" & strPath
       End If
+    ElseIf InStr(LCase(strPath), "file:/") = 1 Then
+      ' Under Mono on Linux the prefix is "file:" before the absolute path "/app/bin".
+      strPath = Mid(strPath, 6)
     End If
     Return strPath
   End Function

@@ -1,5 +1,6 @@
 ' Drives the program's forms as a user would: raises their events, answers their dialogs, and
-' gives each test a fresh current directory (the programs keep their Setting folders under it).
+' gives each test a fresh current directory and the exe's folder without the folders that the
+' programs keep beside it (Setting, log, LogErr).
 ' Shared by the test projects of both VB programs.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -11,6 +12,9 @@ Public MustInherit Class FormTest
     Protected ReadOnly StubsLog As String = Path.Combine(TestDir, "stubs.log")
 
     Protected Sub New()
+        For Each strDir As String In Directory.GetDirectories(pGetAppPath())
+            Directory.Delete(strDir, True)
+        Next
         Directory.CreateDirectory(TestDir)
         Environment.CurrentDirectory = TestDir
         Environment.SetEnvironmentVariable("STUBS_LOG", StubsLog)

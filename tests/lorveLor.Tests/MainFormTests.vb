@@ -318,8 +318,14 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub CloseSavesTheWindowForTheNextStart()
+    Public Sub CloseSavesTheWindowAndHostsForTheNextStartFromAnyDirectory()
         Dim frm = OpenMain()
+        frm.chkEdit.Checked = True
+        Click(frm.cmdAddNew)
+        frm.txtHostName.Text = "SRV4"
+        frm.txtIpAddress.Text = "127.0.0.4"
+        frm.cmbPlace.Text = "KOBE"
+        Assert.Empty(SaveWith(frm))
         frm.Size = New Size(700, 600)
         frm.Left = 20
         frm.Top = 30
@@ -327,8 +333,10 @@ Public Class MainFormTests
         frm.txtVNC.Text = "/opt/myVNC.exe"
         frm.Close()
         Settle()
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(TestDir, "other")).FullName
         Dim again = OpenMain()
         Assert.NotSame(frm, again)
+        Assert.Equal({"SRV4"}, Column(again, 2))
         Assert.Equal({700, 600, 20, 30}, {again.Width, again.Height, again.Left, again.Top})
         Assert.Equal("DejaVu Serif", again.cmbFont.Text)
         Assert.Equal("/opt/myVNC.exe", again.txtVNC.Text)

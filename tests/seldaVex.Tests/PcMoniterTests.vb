@@ -407,13 +407,14 @@ Public Class PcMoniterTests
     <Theory>
     <InlineData("CmdHyperOff", "HyperVOn.bat", "off")>
     <InlineData("CmdHyperOn", "HyperVOff.bat", "auto")>
-    Public Sub HyperVButtonsWriteTheirBatch(ByVal strButton As String, ByVal strBat As String, ByVal strValue As String)
-        Directory.CreateDirectory(basFile.pGetAppPath())
+    Public Sub HyperVButtonsWriteTheirBatchBesideTheExe(ByVal strButton As String, ByVal strBat As String, ByVal strValue As String)
+        Dim strFile = Path.Combine(Path.GetDirectoryName(GetType(frmPcMoniter).Assembly.Location), strBat)
+        File.Delete(strFile)
         Dim frm = OpenMain()
         Dim texts = WithDialogs(Sub() Raise(GetType(frmPcMoniter).GetProperty(strButton, Hidden).GetValue(frm), "Click"), DialogResult.Yes)
         Assert.StartsWith("HyperV", texts(0))
         Assert.Equal({"@echo on", "C:\Windows\System32\bcdedit.exe /set hypervisorlaunchtype " & strValue},
-                     File.ReadAllLines(Path.Combine(basFile.pGetAppPath(), strBat)))
+                     File.ReadAllLines(strFile))
     End Sub
 
     <Fact>
