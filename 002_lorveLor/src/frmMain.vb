@@ -744,40 +744,40 @@ NEXT_RECODE:
 
                 objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width)
                 'Defaultの項目
-                objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 Select Case objCol.Index
                     Case COL_NO
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 1)
 
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     Case COL_PLACE_NM
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 5)
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     Case COL_HOST_NM
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 2)
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     Case COL_TYPE_VNC
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 1)
                         objCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     Case COL_IPADDRESS
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 2)
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     Case COL_USER
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 2)
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     Case COL_SCREEN_W, COL_SCREEN_H
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 2)
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     Case COL_COLOR
                         objCol.Visible = pbolDebugMode
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 2)
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     Case COL_PASSWORD, COL_FILE_FULL, COL_MODE_COPY
                         objCol.Visible = pbolDebugMode
                         objCol.Width = CInt(g.MeasureString(strWork, Me.Font).Width * 2)
-                        objGrid.Columns(objCol.Index).CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                        objGrid.Columns(objCol.Index).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 End Select
 
             End With
@@ -1113,15 +1113,16 @@ NEXT_STEP:
                 End If
                 Call SetTextToGrid(intRowNo)
             Else
+                'TEXT
+                objGrid(COL_FILE_FULL, intRowNo).Value = strFileFullName
+                lblFileNameFull.Text = strFileFullName
                 If lblModeCopy.Visible = True Then
-                    'TEXT
-                    objGrid(COL_FILE_FULL, intRowNo).Value = strFileFullName
-                    lblFileNameFull.Text = strFileFullName
                     objGrid(COL_MODE_COPY, intRowNo).Value = ""
                     lblModeCopy.Visible = False
                 End If
                 Call SetTextToGrid(intRowNo)
             End If
+            txtHostNameRead.Text = txtHostName.Text.Trim
         End If
         Return _RetCode
     End Function

@@ -14,11 +14,13 @@ Public Class MainFormTests
 
     Private Shared Sub WriteHost(ByVal strHost As String, ByVal strPlace As String, ByVal strIp As String,
                                  Optional ByVal strUser As String = "", Optional ByVal strPass As String = "",
-                                 Optional ByVal bolVNC As Boolean = False, Optional ByVal intW As Integer = 0, Optional ByVal intH As Integer = 0)
+                                 Optional ByVal bolVNC As Boolean = False, Optional ByVal intW As Integer = 0, Optional ByVal intH As Integer = 0,
+                                 Optional ByVal objFore As Color = Nothing, Optional ByVal objBack As Color = Nothing)
         File.WriteAllLines(HostFile(strHost), {
             "PLACE_NAME" & KEY & strPlace, "HOST_NAME" & KEY & strHost, "VNC" & KEY & bolVNC.ToString(),
             "IPADDRESS" & KEY & strIp, "USER" & KEY & strUser, "SCREEN_W" & KEY & intW, "SCREEN_H" & KEY & intH,
-            "COLOR_FORE" & KEY & ColorTranslator.ToOle(Color.Red), "COLOR_BACK" & KEY & ColorTranslator.ToOle(Color.Yellow),
+            "COLOR_FORE" & KEY & ColorTranslator.ToOle(If(objFore.IsEmpty, Color.Red, objFore)),
+            "COLOR_BACK" & KEY & ColorTranslator.ToOle(If(objBack.IsEmpty, Color.Yellow, objBack)),
             "PASSWORD" & KEY & If(strPass = "", "", Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(strPass)))},
             Text.Encoding.GetEncoding("Shift-JIS"))
     End Sub
@@ -109,7 +111,7 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub AddedHostIsSavedAndARenamedHostLosesItsOldFile()
+    Public Sub AddedHostIsSaved()
         Dim frm = OpenWithHosts()
         frm.chkEdit.Checked = True
         Click(frm.cmdAddNew)
@@ -131,14 +133,42 @@ Public Class MainFormTests
         Assert.Equal(4, frm.objGrid.RowCount)
         Assert.Equal("NEW01", frm.objGrid(2, 3).Value)
         Assert.False(frm.chkEdit.Checked)
+    End Sub
 
+    <Fact>
+    Public Sub RenamedHostKeepsOnlyItsLastFileWhichDeleteMovesToBackUp()
+        Dim frm = OpenWithHosts()
         SelectRow(frm, 1)
+        For Each strName In {"SRV1B", "SRV1C"}
+            frm.chkEdit.Checked = True
+            frm.txtHostName.Text = strName
+            Assert.Empty(SaveWith(frm))
+        Next
+        Assert.Equal({"SRV1C", "SRV2", "SRV9"}, Directory.GetFiles(pGetPathAppPathSetting(), "*_ServerHostInfo.txt").
+                     Select(Function(f) Path.GetFileName(f).Replace("_ServerHostInfo.txt", "")).OrderBy(Function(f) f).ToArray())
+        Assert.Equal("user1", ReadHost("SRV1C")("USER"))
+        Assert.Equal("SRV1C", frm.objGrid(2, 1).Value)
+        Assert.Equal({"SRV1C" & vbCrLf & " Delete Row"}, WithDialogs(Sub() frm.objMenuDeleteROW.PerformClick(), DialogResult.Yes))
+        Assert.False(File.Exists(HostFile("SRV1C")))
+        Assert.True(File.Exists(Path.Combine(pGetPathAppPathSetting(), "BackUp", "SRV1C_ServerHostInfo.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub EachHostKeepsItsOwnColours()
+        WriteHost("SRV1", "TOKYO", "127.0.0.1")
+        WriteHost("APP02", "TOKYO", "127.0.0.2", objFore:=Color.Black, objBack:=Color.White)
+        Dim frm = OpenMain()
+        Assert.Equal({"APP02", "SRV1"}, Column(frm, 2))
+        Assert.Equal({Color.Black.ToArgb(), Color.White.ToArgb(), Color.Red.ToArgb(), Color.Yellow.ToArgb()},
+                     {frm.objGrid(2, 0).Style.ForeColor.ToArgb(), frm.objGrid(8, 0).Style.BackColor.ToArgb(),
+                      frm.objGrid(2, 1).Style.ForeColor.ToArgb(), frm.objGrid(8, 1).Style.BackColor.ToArgb()})
+        SelectRow(frm, 1)
+        SelectRow(frm, 0)
+        Assert.Equal({Color.Black.ToArgb(), Color.White.ToArgb()}, {frm.lblColor.ForeColor.ToArgb(), frm.lblColor.BackColor.ToArgb()})
         frm.chkEdit.Checked = True
-        frm.txtHostName.Text = "SRV1B"
         Assert.Empty(SaveWith(frm))
-        Assert.False(File.Exists(HostFile("SRV1")))
-        Assert.Equal("user1", ReadHost("SRV1B")("USER"))
-        Assert.Equal("SRV1B", frm.objGrid(2, 1).Value)
+        Assert.Equal({"0", "16777215"}, {ReadHost("APP02")("COLOR_FORE"), ReadHost("APP02")("COLOR_BACK")})
+        Assert.Equal(Color.Yellow.ToArgb(), frm.objGrid(8, 1).Style.BackColor.ToArgb())
     End Sub
 
     <Theory>
