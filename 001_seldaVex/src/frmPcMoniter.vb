@@ -964,6 +964,7 @@ Public Class frmPcMoniter
         clsFrm.chkLogMailSend.Checked = Me.ChkLogSendMail.Checked
         clsFrm.lblSendOK.Visible = Me.lblSendOK.Visible
         clsFrm.txtLogIntervalMin.Text = Me.txtLogIntervalMin.Text
+        clsFrm.txtMonthNum.Text = Me.txtMonthNum.Text
 
         clsFrm.ShowDialog()
         clsFrm.Dispose()

@@ -117,6 +117,13 @@ Public Class PcMoniterTests
         Assert.Contains("LOGOUT:R", saved)
         Assert.Contains("NIC_NAME:" & strNic, saved)
         Assert.Contains("CHK_FILE_LOG:True", saved)
+
+        WithSettings(frm, Sub(dlg)
+                              dlg.TxtNum.Text = "20"
+                              Raise(dlg.CmdUpDate, "Click")
+                          End Sub)
+        Assert.Equal({"20", "6"}, {frm.CmdLogOutTime.Text, frm.txtMonthNum.Text})
+        Assert.Contains("FILE_LOG_MONTHNUM:6", File.ReadAllLines(SettingFile))
     End Sub
 
     <Fact>
