@@ -52,6 +52,15 @@ Public Class MainFormTests
         Return OpenMain()
     End Function
 
+    ''' <summary>Add, as the user starts a new host, with its three required fields.</summary>
+    Private Shared Sub FillNew(ByVal frm As frmMain, ByVal strHost As String, ByVal strIp As String, ByVal strPlace As String)
+        frm.chkEdit.Checked = True
+        Click(frm.cmdAddNew)
+        frm.txtHostName.Text = strHost
+        frm.txtIpAddress.Text = strIp
+        frm.cmbPlace.Text = strPlace
+    End Sub
+
     Private Shared Function SaveWith(ByVal frm As frmMain) As List(Of String)
         Return WithDialogs(Sub() Click(frm.cmdSave), DialogResult.OK)
     End Function
@@ -178,11 +187,7 @@ Public Class MainFormTests
     <InlineData("SRV7", "127.0.0.5", "", "Plse is missing.")>
     Public Sub SaveIsRefusedWithChkFromsMessage(ByVal strHost As String, ByVal strIp As String, ByVal strPlace As String, ByVal strMsg As String)
         Dim frm = OpenMain()
-        frm.chkEdit.Checked = True
-        Click(frm.cmdAddNew)
-        frm.txtHostName.Text = strHost
-        frm.txtIpAddress.Text = strIp
-        frm.cmbPlace.Text = strPlace
+        FillNew(frm, strHost, strIp, strPlace)
         Assert.Equal({strMsg}, SaveWith(frm))
         Assert.Empty(Directory.GetFiles(pGetPathAppPathSetting(), "*_ServerHostInfo.txt"))
         Assert.True(frm.chkEdit.Checked)
@@ -350,11 +355,7 @@ Public Class MainFormTests
     <Fact>
     Public Sub CloseSavesTheWindowAndHostsForTheNextStartFromAnyDirectory()
         Dim frm = OpenMain()
-        frm.chkEdit.Checked = True
-        Click(frm.cmdAddNew)
-        frm.txtHostName.Text = "SRV4"
-        frm.txtIpAddress.Text = "127.0.0.4"
-        frm.cmbPlace.Text = "KOBE"
+        FillNew(frm, "SRV4", "127.0.0.4", "KOBE")
         Assert.Empty(SaveWith(frm))
         frm.Size = New Size(700, 600)
         frm.Left = 20
