@@ -571,17 +571,17 @@ Module basComm
             End If
 
         Catch ex As System.UriFormatException
-            Dim drvRoot As String = System.IO.Path.GetPathRoot(strPathIn).ToString
-            'ルートパスが有効か
-            If String.IsNullOrEmpty(drvRoot) = False Then
-                'ハードディスクの種類を調べる
-                Dim di As New System.IO.DriveInfo(drvRoot)
-                If di.DriveType = System.IO.DriveType.Network Then
-                    Return True
-                End If
-            End If
-
         End Try
+        ' A local path, a mapped network drive among them, is judged by its drive's type.
+        Dim drvRoot As String = System.IO.Path.GetPathRoot(strPathIn).ToString
+        'ルートパスが有効か
+        If String.IsNullOrEmpty(drvRoot) = False Then
+            'ハードディスクの種類を調べる
+            Dim di As New System.IO.DriveInfo(drvRoot)
+            If di.DriveType = System.IO.DriveType.Network Then
+                Return True
+            End If
+        End If
 
         Return False
 
@@ -603,7 +603,7 @@ Module basComm
         intAddLen = intLen - pLenByte(strIn)
 
         If intAddLen > 0 Then
-            For i = 0 To intAddLen
+            For i = 1 To intAddLen
                 sb.Append(" ")
             Next
         Else
@@ -967,7 +967,7 @@ Module basComm
                     End If
                     '-- 対象文字列までの文字列と交換文字列を戻り値に登録
                     rtnVal = rtnVal & Mid(inMoji, pos2, pos1 - pos2) & afterMoji
-                    If InStr(pos1 + beforeLen + 1, inMoji, beforeMoji) = 0 Then
+                    If InStr(pos1 + beforeLen, inMoji, beforeMoji) = 0 Then
                         '-- これ以上の対象文字列がなければ
                         '-- これ以降の文字列を戻り値に登録して抜ける
                         If dataLen >= pos2 + beforeLen Then
@@ -983,7 +983,7 @@ Module basComm
                 Loop
             End If
             ' No match leaves the input unchanged.
-            If rtnVal = "" Then
+            If InStr(inMoji, beforeMoji) = 0 Then
                 rtnVal = inMoji
                 Exit Do
             Else
@@ -1530,7 +1530,7 @@ Module basComm
 
                 If IsNull(rAdd) Then
                     rAdd = strIn
-                ElseIf IsNumeric(rAdd) AndAlso CDbl(rAdd) = 1 Then
+                ElseIf rAdd Is Nothing Then
                     rAdd = strIn
                 ElseIf rAdd = vbNullChar Then
                     rAdd = strIn
@@ -1867,10 +1867,10 @@ Module basComm
     ''' InDateをvbdate
     ''' </summary>
     ''' <param name="varIn"></param>
-    ''' <param name="strFormat">"yyyy/mm/dd"</param>
+    ''' <param name="strFormat">"yyyy/MM/dd"</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function pIn2Date(ByVal varIn As Object, Optional ByVal strFormat As String = "yyyy/mm/dd") As String
+    Public Function pIn2Date(ByVal varIn As Object, Optional ByVal strFormat As String = "yyyy/MM/dd") As String
         If IsNull(varIn, True) Then
             pIn2Date = ""
         ElseIf Not IsDate(varIn) Then
@@ -2062,7 +2062,7 @@ Module basComm
                     Else
                         rUser = strSpl(0)
                         rPass = strSpl(1)
-                        Console.WriteLine(" 引数　　　　　." & strCmd)
+                        Console.WriteLine(" 引数　　　　　." & Replace(strCmd, "/" & rPass & "@", "/****@"))
                         Console.WriteLine(" 分析　　　　　." & rUser & "/" & "****" & "@" & rConn)
                     End If
 
@@ -2119,8 +2119,8 @@ Module basComm
             intHour = ts.Hours
             ' Days are not included in this sum: 5 hours 30 minutes gives 330.
             intMinuites = ts.Minutes + intHour * 60
-            ' Two or more whole days report the cap of 1440. Errors report 0.
-            If intDay > 1 Then
+            ' One or more whole days report the cap of 1440. Errors report 0.
+            If intDay >= 1 Then
                 intMinuites = 1440
             End If
         Catch ex As Exception
@@ -2876,7 +2876,7 @@ Module basComm
                 pFileDelete(cutFileName, "")
                 pDoevents()
                 'テキストファイルをオープン
-                Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(execute.ToString().Trim(), strFile)
+                Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(execute.ToString().Trim(), """" & strFile & """")
             Else
             End If
         Catch ex As Exception
@@ -3072,7 +3072,7 @@ Module basComm
     ''' <remarks></remarks>
     Public Function pGetCode(ByVal strCheck As String) As System.Text.Encoding
 
-        Dim bytes As Byte() = System.Text.Encoding.Unicode.GetBytes(strCheck)
+        Dim bytes As Byte() = System.Text.Encoding.GetEncoding(28591).GetBytes(strCheck) 'one byte per character, as read
         Dim length As Integer = bytes.Length
         Dim bufByte As Byte
         Dim bufByte2 As Byte
@@ -3208,7 +3208,7 @@ Module basComm
 
         'Urlの最後に「/」が来るまで一旦文字列を抽出する
         '例：http://hoge.hoge.net/hogehoge/hoge.html　→　http://hoge.hoge.net/"
-        strResult = Mid(strURL, 1, InStr(InStr(strURL, "//") + 2, strURL, "/") - 1)
+        strResult = Mid(strURL, 1, InStr(InStr(strURL, "//") + 2, strURL & "/", "/") - 1)
 
         Dim intStartPos As Integer  '文字を探し始める位置
         Dim intSearchPos As Integer '検索の結果

@@ -450,9 +450,8 @@ PP_EXIT:
         End If
 
         For intCt = 0 To objCmb.Items.Count - 1
-            ' Items are always upper-cased before comparing, so a match needs strWK in upper case.
-            ' bolUpper upper-cases the current text for that.
-            If strWK = UCase(objCmb.Items(intCt)) Then
+            ' bolUpper upper-cases both the current text and the item, so the match ignores case.
+            If strWK = If(bolUpper, UCase(objCmb.Items(intCt)), objCmb.Items(intCt).ToString) Then
                 bolFind = True
                 Exit For
             End If

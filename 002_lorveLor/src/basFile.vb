@@ -1044,7 +1044,7 @@ Module basFile
         'ファイル ディレクトリ名
         pinfF.Folder = pGetFilePathName2PathNameNet(pinfF.FullName)
         'ファイル 拡張子
-        pinfF.Extend = pGetFileName2ExtendNameNet(pinfF.FullName)
+        pinfF.Extend = LCase(pGetFileName2ExtendNameNet(pinfF.FullName))
 
         '1/24
         strDriveName = System.IO.Path.GetPathRoot(pinfF.FullName)
@@ -1085,9 +1085,9 @@ Module basFile
           If pinfF.FileVersion.Length = 0 Then
             pinfF.FileVersionStr = ""
           Else
-            pinfF.FileVersionStr = pIn2Number(pinfF.FileVersion).ToString("0") &
-                                     "." & pIn2Number(pinfF.FileMajorPart).ToString("0") &
-                                     "." & pIn2Number(pinfF.FileMinorPart).ToString("0")
+            pinfF.FileVersionStr = pIn2Number(pinfF.FileMajorPart).ToString("0") &
+                                     "." & pIn2Number(pinfF.FileMinorPart).ToString("0") &
+                                     "." & pIn2Number(pinfF.FileBuildPart).ToString("0")
           End If
           pinfF.bolGetFileVerInfo = True
           pinfF.PrivateBuild = pIn2String(vi.PrivateBuild)
@@ -1111,9 +1111,9 @@ Module basFile
           If pinfF.ProductVersion.Length = 0 Then
             pinfF.ProductVersionStr = ""
           Else
-            pinfF.ProductVersionStr = pIn2Number(pinfF.ProductVersion).ToString("0") &
-                                     "." & pIn2Number(pinfF.ProductMajorPart).ToString("0") &
-                                     "." & pIn2Number(pinfF.ProductMinorPart).ToString("0")
+            pinfF.ProductVersionStr = pIn2Number(pinfF.ProductMajorPart).ToString("0") &
+                                     "." & pIn2Number(pinfF.ProductMinorPart).ToString("0") &
+                                     "." & pIn2Number(pinfF.ProductBuildPart).ToString("0")
           End If
           pinfF.bolGetProductInfo = True
         Catch ex As Exception
@@ -1150,7 +1150,7 @@ Module basFile
       'フォルダやファイルが見つからない場合には例外が発生し, 
       'FileList には何も値が入らない. 
 
-      lngcount = UBound(FileList)
+      lngcount = UBound(FileList) + 1
 
     Catch ex As Exception
     End Try
@@ -1288,18 +1288,16 @@ Module basFile
     For i = 0 To UBound(strExtends)
       If strExtends(i) = "*." Then Continue For
       Try
-        strSubFolders = IO.Directory.GetDirectories(strPath, strExtends(i), SearchOption.TopDirectoryOnly)
-        If strSubFolders.Length = 0 Then
-          strFileS_B = IO.Directory.GetFiles(strPath, strExtends(i), SearchOption.TopDirectoryOnly)
-        Else
-          For c = 0 To strSubFolders.Length - 1
-            If bolSubFolder = True Then
-              strFileS_B = IO.Directory.GetFiles(strSubFolders(c), strExtends(i), SearchOption.AllDirectories)
-            Else
-              strFileS_B = IO.Directory.GetFiles(strSubFolders(c), strExtends(i), SearchOption.TopDirectoryOnly)
-            End If
-          Next
-        End If
+        strSubFolders = IO.Directory.GetDirectories(strPath, If(bolSubFolder, "*", strExtends(i)), SearchOption.TopDirectoryOnly)
+        ' The top folder's files come first, then each subfolder's.
+        strFileS_B = IO.Directory.GetFiles(strPath, strExtends(i), SearchOption.TopDirectoryOnly)
+        For c = 0 To strSubFolders.Length - 1
+          If bolSubFolder = True Then
+            strFileS_B = strFileS_B.Concat(IO.Directory.GetFiles(strSubFolders(c), strExtends(i), SearchOption.AllDirectories)).ToArray
+          Else
+            strFileS_B = strFileS_B.Concat(IO.Directory.GetFiles(strSubFolders(c), strExtends(i), SearchOption.TopDirectoryOnly)).ToArray
+          End If
+        Next
 
         If strFileS_B.Length = 0 Then
 
@@ -1484,7 +1482,7 @@ Module basFile
           n = n + strFileS_B.Length
         End If
 
-        strSubFolders = IO.Directory.GetDirectories(strPath, strExtends(i), SearchOption.TopDirectoryOnly)
+        strSubFolders = IO.Directory.GetDirectories(strPath, If(bolSubFolder, "*", strExtends(i)), SearchOption.TopDirectoryOnly)
         If strSubFolders.Length = 0 Then
         Else
           For c = 0 To strSubFolders.Length - 1
@@ -1570,7 +1568,7 @@ Module basFile
           n = n + strFileS_B.Length
         End If
 
-        strSubFolders = IO.Directory.GetDirectories(strPath, strExtends(i), SearchOption.TopDirectoryOnly)
+        strSubFolders = IO.Directory.GetDirectories(strPath, If(bolSubFolder, "*", strExtends(i)), SearchOption.TopDirectoryOnly)
         If strSubFolders.Length = 0 Then
         Else
           For c = 0 To strSubFolders.Length - 1
@@ -1650,13 +1648,17 @@ Module basFile
       If strExtends(i) = "*." Then Continue For
       Try
         If bolSubFolder = True Then
-          rfileFull = IO.Directory.GetFiles(strPath, strExtends(i), SearchOption.AllDirectories)
+          strTmp = IO.Directory.GetFiles(strPath, strExtends(i), SearchOption.AllDirectories)
         Else
-          rfileFull = IO.Directory.GetFiles(strPath, strExtends(i), SearchOption.TopDirectoryOnly)
+          strTmp = IO.Directory.GetFiles(strPath, strExtends(i), SearchOption.TopDirectoryOnly)
         End If
-        If rfileFull.Length = 0 Then
+        If strTmp.Length = 0 Then
 
         Else
+          ' Each extension's files follow those of the extensions before it.
+          ReDim Preserve rfileFull(n + UBound(strTmp))
+          strTmp.CopyTo(rfileFull, n)
+          n = n + strTmp.Length
           pRetVal = eRetCode.ok
         End If
       Catch ex As Exception
@@ -1749,6 +1751,7 @@ Module basFile
     If bolSubFolder = True Then
       iEnum = IO.Directory.EnumerateDirectories(strPath, "*", SearchOption.TopDirectoryOnly)
       For Each strSubPath In iEnum
+       Try
         Dim dirInfo As New System.IO.DirectoryInfo(strSubPath)
         Dim files1 As System.Collections.Generic.IEnumerable(Of System.IO.FileInfo) _
         = dirInfo.EnumerateFiles("*", SearchOption.AllDirectories)
@@ -1771,6 +1774,9 @@ Module basFile
             rfileFull(dblCnt) = ofile.FullName
           End If
         Next
+       Catch ex As Exception
+        ' A folder that cannot be read is skipped; the files found so far stay listed.
+       End Try
       Next
     End If
     ' dblCnt starts at -1, so any value of 0 or more means at least one file was listed.

@@ -1027,7 +1027,7 @@ NEXT_STEP:
         Else
             '既存かもしれない
             bolBacup = True
-            strFileFullNameBack = "bk_" & strFileFullName
+            strFileFullNameBack = pAdd_PathFileNet(strPath, "bk_" & strNewFileNm)
             pFileDelete(strFileFullNameBack, "")
             pFileRename(strFileFullName, strFileFullNameBack, False)
         End If
