@@ -27,11 +27,11 @@ Module basNetwork
 			If mComputerName.ToLower = "devpc01" Then strVMWare = "@@@@@"
 			lngTime = DateDiff(DateInterval.Second, mPrvDateTime, datenow)
 
-			' infNet is a Structure, so each Add stores a copy, and reusing the variable does not
-			' change earlier entries.
+			' infNet is a Structure, so each Add stores a copy; it starts empty for each adapter.
 			For Each ifc In ifs
 				' ネットワークインターフェイスの稼働状態をチェックする
 				If ifc.OperationalStatus = System.Net.NetworkInformation.OperationalStatus.Up AndAlso ifc.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback AndAlso ifc.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Tunnel Then
+					infNet = New pinfNetworkVolume
 					infNet.strNicName = ifc.Name
 					' Name checks are lower-cased, so the vmware and vethernet filters ignore
 					' case. bolAll keeps these adapters.

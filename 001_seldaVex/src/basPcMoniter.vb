@@ -229,6 +229,8 @@ Module basPcMoniter
                 infM.ErrMsg = ex.Message
             Catch ex As Exception
                 infM.ErrMsg = ex.Message
+            Finally
+                objWrite.Close()
             End Try
         End If
 

@@ -66,29 +66,29 @@ Module basWinAPI
     ByVal dwProcessId As Integer) As Integer
     'CloseHandleという関数を使えるようにする
     Private Declare Function CloseHandle Lib "kernel32" ( _
-    ByVal hObject As Integer) As Integer
+    ByVal hObject As IntPtr) As Integer
     'TerminateProcessという関数を使えるようにする
     Private Declare Function TerminateProcess Lib "kernel32" ( _
     ByVal hProcess As Integer, _
     ByVal uExitCode As Integer) As Integer
 
     'プロセス一覧取得に必要なAPI関数の宣言
-    Private Declare Function CreateToolhelp32Snapshot Lib "kernel32" (ByVal Flags As Integer, ByVal ProcessID As Integer) As Integer
-    Private Declare Function Process32First Lib "kernel32" (ByVal lngHandleshot As Integer, ByRef ProcessEntry As PROCESSENTRY32) As Integer
-    Private Declare Function Process32Next Lib "kernel32" (ByVal lngHandle As Integer, ByRef ProcessEntry As PROCESSENTRY32) As Integer
+    Private Declare Function CreateToolhelp32Snapshot Lib "kernel32" (ByVal Flags As Integer, ByVal ProcessID As Integer) As IntPtr
+    Private Declare Function Process32First Lib "kernel32" (ByVal lngHandleshot As IntPtr, ByRef ProcessEntry As PROCESSENTRY32) As Integer
+    Private Declare Function Process32Next Lib "kernel32" (ByVal lngHandle As IntPtr, ByRef ProcessEntry As PROCESSENTRY32) As Integer
 
     'プロセス一覧取得に必要な構造体の宣言
     Private Structure PROCESSENTRY32
         Public Size As Integer
         Public RefCount As Integer
         Public ProcessID As Integer
-        Public HeapID As Integer
+        Public HeapID As IntPtr
         Public ModuleID As Integer
         Public ThreadCount As Integer
         Public ParentProcessID As Integer
         Public BasePriority As Integer
         Public Flags As Integer
-        <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=261)> Public FileName As String
+        <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=260)> Public FileName As String
     End Structure
     Private Const SYNCHRONIZE = &H100000
     Private Const PROCESS_TERMINATE As Integer = 1
@@ -241,7 +241,7 @@ Module basWinAPI
         '関数の戻り値
         pGetProcess = eRetCode.failed
         'スナップショットのハンドル
-        Dim SnapshotHandle As Integer = 0
+        Dim SnapshotHandle As IntPtr = IntPtr.Zero
         'DLLの戻り値
         Dim DLLReturnValue As Integer = 0
         'プロセス情報 （最後の引数に渡す）
@@ -262,7 +262,8 @@ Module basWinAPI
 
         'スナップショットを作る
         SnapshotHandle = CreateToolhelp32Snapshot(TH32CS_SNAPPROCESS, 0)
-        procEntry.Size = SIZEOF_PROCESSENTRY32
+        ' 296 bytes in a 32-bit process, 304 in a 64-bit one.
+        procEntry.Size = System.Runtime.InteropServices.Marshal.SizeOf(procEntry)
 
         '最初のプロセス情報を取得する
         DLLReturnValue = Process32First(SnapshotHandle, procEntry)

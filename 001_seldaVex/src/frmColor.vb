@@ -203,7 +203,7 @@ EndExit:
     Private Sub chkLogMailSend_CheckedChanged(sender As Object, e As EventArgs) Handles chkLogMailSend.CheckedChanged
         panMail.Enabled = chkLogMailSend.Checked
         If chkLogMailSend.Checked = True Then
-            If ChkLog.Checked = True Then
+            If ChkLog.Checked = False Then
                 ChkLog.Checked = True
             End If
         End If

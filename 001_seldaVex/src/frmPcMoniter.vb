@@ -17,7 +17,7 @@ Public Class frmPcMoniter
         ByVal cchReturn As Integer,
         ByVal hwndCallback As Integer) As Integer
 
-    Private Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Long)
+    Private Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
 #End Region
 
 #Region "変数:Class Level"
@@ -181,11 +181,10 @@ Public Class frmPcMoniter
 
         Try
             Me.minfCPU.Close()
+            Me.minfCPU.Dispose()
         Catch ex As Exception
 
         End Try
-
-        Me.minfCPU.Dispose()
 
         '項目の設定
         GetSaveFormControlSetting(basComm.eGetSave.eSave)
@@ -913,10 +912,10 @@ Public Class frmPcMoniter
 
     Private Sub CalcNextPutLog(bolAppFirst As Boolean)
         Dim intIntervalMin As Integer = CInt(basComm.pIn2Number(Me.txtLogIntervalMin.Text))
-        ' Interval from txtLogIntervalMin: 0 or less becomes 10 minutes, 180 or more becomes 190,
+        ' Interval from txtLogIntervalMin: 0 or less becomes 10 minutes, over 180 becomes 180,
         ' and 45 stays 45.
         If intIntervalMin <= 0 Then intIntervalMin = 10
-        If intIntervalMin >= 180 Then intIntervalMin = 190
+        If intIntervalMin > 180 Then intIntervalMin = 180
 
 
         ' At startup the first log falls due together with the first scheduled PC info refresh.
@@ -1389,7 +1388,7 @@ Public Class frmPcMoniter
 
         '--------------------------------------
         '始めに存在するドライブを削除
-        For Each info In Me.Controls
+        For Each info In Me.Controls.OfType(Of Control).ToArray
             i += 1
             ' Only generated labels, tagged ADD or ADDUSB, are removed. The designer labels for C
             ' stay and are refilled.
@@ -1402,6 +1401,7 @@ Public Class frmPcMoniter
                     If strTag = Me.mMSG_ADD Or
                         strTag = Me.mMSG_ADDUSB Then
                         Me.Controls.Remove(info)
+                        info.Dispose()
                     End If
                 End If
             End If
@@ -1774,8 +1774,8 @@ Public Class frmPcMoniter
         Dim intI As Integer = 0
         Dim dblMax As Double = 0
 
-        ' Horizontal step divides by intMaxCount - 1: 224 / 58 is about 3.86 px per sample.
-        Dim dblPaintWidth = Me.PicG.Width / (Me.minfMem.intMaxCount - 1)
+        ' Horizontal step divides by intMaxCount, the number of segments: 224 / 59 is about 3.80 px.
+        Dim dblPaintWidth = Me.PicG.Width / Me.minfMem.intMaxCount
         Dim dblPaintHeight As Double = 0
         Dim dblPanelHight As Double = Me.PicG.Height
         Dim grf = Graphics.FromImage(Me.PicG.Image) '描画クラスの作成
@@ -1824,7 +1824,7 @@ Public Class frmPcMoniter
         grf.FillRectangle(Brushes.Black, 0, 0, Me.PicG.Width, Me.PicG.Height)
         '1分毎にラインを出力
         myPen = New Pen(System.Drawing.Color.Gray, 1)
-        ' A grey line every 4 samples. x is 0, 15, 31 and so on, with the last at sample 56.
+        ' A grey line every 4 samples. x is 0, 15, 30 and so on, with the last at sample 56.
         For intI = 0 To Me.minfMem.intMaxCount Step 4
             intStartX = CInt(intI * dblPaintWidth)
             pt1 = New Point(intStartX, 0)
@@ -2484,7 +2484,7 @@ L01:
             End If
         Catch ex As Exception
         Finally
-            objStreamWriter.Dispose()
+            If Not IsNothing(objStreamWriter) Then objStreamWriter.Dispose()
 
         End Try
 

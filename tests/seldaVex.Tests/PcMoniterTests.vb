@@ -71,10 +71,14 @@ Public Class PcMoniterTests
         Dim frm = OpenMain()
         frm.lblCompName.Text = ""
         frm.lblTime.Text = ""
+        Dim lblDrives = frm.Controls.OfType(Of Label).Where(Function(l) "ADD".Equals(l.Tag)).ToArray
         SetField(frm, "mdatNextPcInfo", Now.AddMinutes(-1))
         Raise(frm.objTimer, "Tick")
         Assert.Equal(Environment.MachineName, frm.lblCompName.Text)
         Assert.NotEqual("", frm.lblTime.Text)
+        ' The drive rows are made anew, each once; the old labels are let go.
+        Assert.Equal(lblDrives.Length, frm.Controls.OfType(Of Label).Count(Function(l) "ADD".Equals(l.Tag)))
+        Assert.All(lblDrives, Sub(l) Assert.True(l.IsDisposed))
         Dim datNext As Date = GetType(frmPcMoniter).GetField("mdatNextPcInfo", Hidden).GetValue(frm)
         Assert.InRange(datNext, Now.AddMinutes(4.9), Now.AddMinutes(5.1))
     End Sub
@@ -291,6 +295,15 @@ Public Class PcMoniterTests
         Threading.Thread.Sleep(1000)
         TickWithLogDue(frm)
         Assert.True(Directory.Exists(Path.Combine(LogFolder(), "200002")))
+
+        ' A log that cannot be written leaves the monitoring running.
+        Directory.Delete(Path.Combine(LogFolder(), Now.ToString("yyyyMM")), True)
+        File.WriteAllText(Path.Combine(LogFolder(), Now.ToString("yyyyMM")), "")
+        TickWithLogDue(frm)
+        frm.lblCompName.Text = ""
+        SetField(frm, "mdatNextPcInfo", Now.AddMinutes(-1))
+        Raise(frm.objTimer, "Tick")
+        Assert.Equal(Environment.MachineName, frm.lblCompName.Text)
     End Sub
 
     <Fact>
