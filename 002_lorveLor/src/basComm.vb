@@ -1204,7 +1204,7 @@ Module basComm
                 pReplaceNGAscii = Replace(pReplaceNGAscii, """", StrConv("""", vbWide)) '"""で置き換えない
                 pReplaceNGAscii = Replace(pReplaceNGAscii, "<", StrConv("<", vbWide))  '"＜"で置き換えない
                 pReplaceNGAscii = Replace(pReplaceNGAscii, ">", StrConv(">", vbWide))  '"＞"で置き換えない
-                pReplaceNGAscii = Replace(pReplaceNGAscii, ".", StrConv(".", vbWide))  '"．"で置き換えない
+                pReplaceNGAscii = Replace(pReplaceNGAscii, "|", StrConv("|", vbWide))  '"｜"で置き換えない
             Else
                 pReplaceNGAscii = Replace(pReplaceNGAscii, "\", strConvM)   '"\"で置き換えない
                 pReplaceNGAscii = Replace(pReplaceNGAscii, "/", strConvM)   '"/"で置き換えない
@@ -3578,6 +3578,8 @@ Module basComm
 
         Catch ex As Exception
             '接続時にエラーが発生した時
+        Finally
+            udpClt.Close()
         End Try
 
     End Function

@@ -36,7 +36,7 @@ Module basCommForm
     Private Declare Function SetWindowPos Lib "user32.dll" (ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
     Private Declare Function UnhookWindowsHookEx Lib "user32.dll" (ByVal hHook As Integer) As Integer
     Private Declare Function SystemParametersInfo Lib "USER32" Alias "SystemParametersInfoA" (ByVal uAction As Integer, ByVal uParam As Integer, ByRef lpvParam As infRect, ByVal fuWinIni As Integer) As Integer
-    Private Declare Function GetCursorPos Lib "user32" (ByVal lpPoint As pinfPOINTAPI) As Integer
+    Private Declare Function GetCursorPos Lib "user32" (ByRef lpPoint As pinfPOINTAPI) As Integer
 
     Private mlngX As Long = 0
     Private mlngY As Long = 0
@@ -1066,7 +1066,7 @@ PP_EXIT:
                             cnt2.Enabled = bolOn
                         End If
 
-                        If cnt2.GetType.Name.ToLower = "chkeckbox" Then
+                        If cnt2.GetType.Name.ToLower = "checkbox" Then
                             If bolTagCheck = True And pIn2String(cnt2.Tag, False, "", False) <> "" Then
                                 Continue For
                             End If
@@ -1078,13 +1078,13 @@ PP_EXIT:
                             For Each cnt3 As Control In cnt2.Controls
                                 If cnt3.GetType.Name.ToLower = "button" Then
                                     If bolTagCheck = True And pIn2String(cnt3.Tag, False, "", False) <> "" Then
-                                        Exit For
+                                        Continue For
                                     End If
                                     cnt3.Enabled = bolOn
                                 End If
-                                If cnt3.GetType.Name.ToLower = "chkeckbox" Then
+                                If cnt3.GetType.Name.ToLower = "checkbox" Then
                                     If bolTagCheck = True And pIn2String(cnt3.Tag, False, "", False) <> "" Then
-                                        Exit For
+                                        Continue For
                                     End If
                                     cnt3.Enabled = bolOn
                                 End If

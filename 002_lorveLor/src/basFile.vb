@@ -918,7 +918,7 @@ Module basFile
         strDbg = "pExecuteFile.でエラーがありました."
         strDbg = strDbg & vbCrLf & " " & ex.Message
         strDbg = strDbg & vbCrLf & "のエラーがありました."
-        MsgBox(strDbg, vbOKOnly, vbCritical)
+        MsgBox(strDbg, vbOKOnly Or vbCritical)
       End Try
     End If
     Exit Sub
@@ -933,7 +933,7 @@ Module basFile
       strDbg = strDbg & vbCrLf & " フォルダ:" & pGetFilePathName2PathNameNet(strFile)
       strDbg = strDbg & vbCrLf & " ファイル:" & pGetFilePathName2FileNameNet(strFile)
       strDbg = strDbg & vbCrLf & "のエラーがありました."
-      MsgBox(strDbg, vbOKOnly, vbCritical)
+      MsgBox(strDbg, vbOKOnly Or vbCritical)
       Exit Sub
     End If
     Try
@@ -949,11 +949,12 @@ Module basFile
       ' Blocks the calling thread until the process exits. On the UI thread the window stops
       ' responding meanwhile.
       p.WaitForExit()
+      p.Dispose()
     Catch ex As Exception
       strDbg = "pExecuteFileBatHidden.でエラーがありました."
       strDbg = strDbg & vbCrLf & " " & ex.Message
       strDbg = strDbg & vbCrLf & "のエラーがありました."
-      MsgBox(strDbg, vbOKOnly, vbCritical)
+      MsgBox(strDbg, vbOKOnly Or vbCritical)
     End Try
     Exit Sub
   End Sub
@@ -988,13 +989,13 @@ Module basFile
       If bolRet Then
       Else
         strDbg = "pOpenFileProperties.でエラーがありました."
-        MsgBox(strDbg, vbOKOnly, vbCritical)
+        MsgBox(strDbg, vbOKOnly Or vbCritical)
       End If
     Catch ex As Exception
       strDbg = "pExecuteFile.でエラーがありました."
       strDbg = strDbg & vbCrLf & " " & ex.Message
       strDbg = strDbg & vbCrLf & "のエラーがありました."
-      MsgBox(strDbg, vbOKOnly, vbCritical)
+      MsgBox(strDbg, vbOKOnly Or vbCritical)
     End Try
     Exit Sub
 
@@ -2607,6 +2608,7 @@ Module basFile
       ' strMatchFile is a GetFiles search pattern, such as an exact name or "*.log".
       For Each strFile In System.IO.Directory.GetFiles(strPath, strMatchFile)
         pinfF2 = pGetFileInfo(strFile, bolWaitMode)
+        bolSerch = False
         If pinfF2.retCode = eRetCode.ok Then
           bolSerch = True
         End If
@@ -2814,7 +2816,12 @@ Module basFile
       miniFileName = pGetIniFileNameFull()
     End If
     l = WritePrivateProfileString(strSectionName, strKeyName, strData, miniFileName)
-    pAPISaveIni = eRetCode.ok
+    ' The API returns 0 when the file could not be written.
+    If l = 0 Then
+      pAPISaveIni = eRetCode.failed
+    Else
+      pAPISaveIni = eRetCode.ok
+    End If
   End Function
   '**************************************************************************************
   '機能      : ファイル・コピー
@@ -3273,6 +3280,7 @@ Module basFile
     Else
       strErrMsg = "保存に失敗しました." & vbCrLf & strErrMsg
       MsgBox(strErrMsg, vbCritical, "確認")
+      Return eRetCode.failed
     End If
     Return eRetCode.ok
   End Function

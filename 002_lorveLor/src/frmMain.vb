@@ -138,7 +138,7 @@ Public Class frmMain
         Dim intControlTop As Integer = 0
         Dim intControlLeft As Integer = panEdit.Left
 
-        If sizeRet.Width < mFORM_W Or sizeRet.Height < mFORM_H Then
+        If Me.Width < mFORM_W Or Me.Height < mFORM_H Then
             Me.Width = mFORM_W   'ステータスバー表示時
             Me.Height = mFORM_H   'ステータスバー表示時
             sizeRet = Me.ClientSize
@@ -338,6 +338,7 @@ Public Class frmMain
 
         Me.Visible = False
         _frm.ShowDialog()
+        _frm.Dispose()
         lblColor.BackColor = pobjColorBack
         lblColor.ForeColor = pobjColorFore
         Me.Visible = True
@@ -837,6 +838,7 @@ NEXT_RECODE:
             s = System.IO.Directory.GetFiles(_strPath, "*" & mFileKeyName, System.IO.SearchOption.TopDirectoryOnly)
             If s.Length = 0 Then Exit Function
             For ii As Integer = 0 To s.Count - 1
+                infRow = New minfRow
                 '読込処理
                 Try
                     cStream = New System.IO.StreamReader(s(ii), System.Text.Encoding.GetEncoding("Shift-JIS"))
@@ -1151,7 +1153,7 @@ NEXT_STEP:
             'ファイル名の取得
             If strFileFullName.Length = 0 Then
                 strNm = pIn2String(objGrid(COL_HOST_NM, intRowNo).Value, False, "", False) & mFileKeyName
-                strFileFullName = pAdd_PathFileNet(strMoveBaoPath, strNm)
+                strFileFullName = pAdd_PathFileNet(strNmBasePath, strNm)
             Else
                 strNm = pGetFilePathName2FileNameNet(strFileFullName)
             End If
