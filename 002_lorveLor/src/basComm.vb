@@ -3072,7 +3072,7 @@ Module basComm
     ''' <remarks></remarks>
     Public Function pGetCode(ByVal strCheck As String) As System.Text.Encoding
 
-        Dim bytes As Byte() = System.Text.Encoding.GetEncoding(28591).GetBytes(strCheck) 'one byte per character, as read
+        Dim bytes As Byte() = System.Text.Encoding.GetEncoding(28591).GetBytes(strCheck) 'each character back to the byte it was read from
         Dim length As Integer = bytes.Length
         Dim bufByte As Byte
         Dim bufByte2 As Byte
