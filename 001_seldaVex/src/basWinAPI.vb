@@ -97,7 +97,6 @@ Module basWinAPI
     Private Const TH32CS_SNAPTHREAD As Integer = &H4
     Private Const TH32CS_SNAPMODULE As Integer = &H8
     Private Const TH32CS_SNAPALL As Integer = (TH32CS_SNAPHEAPLIST Or TH32CS_SNAPPROCESS Or TH32CS_SNAPTHREAD Or TH32CS_SNAPMODULE)
-    Private Const SIZEOF_PROCESSENTRY32 As Integer = 296
 
     'close button remove
     'ウィンドウメニューのハンドルを取得するDLLをインポート
