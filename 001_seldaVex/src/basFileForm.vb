@@ -1,7 +1,6 @@
 Option Explicit On
 Imports seldaVex.basComm
 Module basFileForm
-	Dim mRetVal As seldaVex.basComm.eRetCode = basComm.eRetCode.failed
 	''' <summary>
 	''' Extensions come comma-separated without the dot, e.g. "csv,txt" gives the filter
 	''' "*.csv;*.txt". Returns "" when the dialog is cancelled.
@@ -59,7 +58,6 @@ Module basFileForm
 		'ダイアログボックスに表示される説明テキストを指定する
 		objFBD.Description = strTitle
 		'ダイアログボックスのルートフォルダを指定する
-		If strDefPath = "" Then strDefPath = ""
 		objFBD.SelectedPath = strDefPath
 		'ユーザーが新しいフォルダを作成できるようにする
 		'デフォルトでTrue
@@ -82,7 +80,6 @@ Module basFileForm
 		Dim strSendToFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.SendTo)
 		Dim strTargetFile As String = System.Windows.Forms.Application.ExecutablePath
 		Dim strLinkFile As String = basFile.pAdd_PathFile(strSendToFolder, basFile.pGetApp2RouteExecuteName() & ".lnk")
-		Dim ps As IntPtr = Nothing
 		If Not basComm.IsNull(strLinkAdd, True) Then
 			strLinkFile = basFile.pAdd_PathFile(strSendToFolder, basFile.pGetApp2RouteExecuteName() & strLinkAdd & ".lnk")
 		End If

@@ -18,7 +18,6 @@ Module basPcMoniter
         Dim strValue As String = ""
         Dim dblValue As Double = 0
 
-        Dim bolValue As Boolean = False
         Dim objRead As IO.StreamReader
         Dim objWrite As IO.StreamWriter
 
@@ -45,11 +44,6 @@ Module basPcMoniter
                                 strValue = Mid(strFSV, iLng + 1)
                                 dblValue = pIn2Numeric(strValue)
                                 dv = ColorTranslator.FromOle(dblValue)
-                                If UCase(strValue) = "TRUE" Then
-                                    bolValue = True
-                                Else
-                                    bolValue = False
-                                End If
                                 Select Case strName
                                     Case "BackColor:"
                                         rBackColor = dv
@@ -90,15 +84,7 @@ Module basPcMoniter
     End Function
 
     Private Function ConvColor2Num(ByVal objColor As Color) As Integer
-        Dim iROO As Integer = 0
-        Dim iGGG As Integer = 0
-        Dim iBBB As Integer = 0
-
-        iROO = objColor.R
-        iGGG = objColor.G
-        iBBB = objColor.B
-
-        ConvColor2Num = RGB(iROO, iGGG, iBBB)
+        ConvColor2Num = RGB(objColor.R, objColor.G, objColor.B)
     End Function
 
     Public Function pGetSaveMailInfo(ByVal bolGet As Boolean, ByRef infM As pinfMail) As eRetCode

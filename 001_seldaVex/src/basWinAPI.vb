@@ -132,12 +132,12 @@ Module basWinAPI
     Public Sub pSetWindowPos2Low(ByVal hWnd As Long, _
                                    Optional ByVal bolSetWinPosXY As Boolean = True)
         Dim Res As IntPtr = IntPtr.Zero
-        Dim HWND_BOTTOM As IntPtr = 1
+        Dim HWND_BOTTOM As IntPtr = mHWND_BOTTOM
         Dim X As IntPtr = 0
         Dim Y As IntPtr = 0
         Dim Width As IntPtr = 0
         Dim Height As IntPtr = 0
-        Dim flags As IntPtr = 3
+        Dim flags As IntPtr = mSWP_NOMOVE Or mSWP_NOSIZE
         Try
             Dim hProgramManagerHandle As IntPtr
             hProgramManagerHandle = FindWindow(Nothing, "Program Manager")
@@ -154,12 +154,12 @@ Module basWinAPI
     Public Sub pSetWindowPos2BackMost(ByVal hWnd As Long, _
                                  Optional ByVal bolSetWinPosXY As Boolean = True)
         Dim Res As IntPtr = IntPtr.Zero
-        Dim HWND_BOTTOM As IntPtr = 1
+        Dim HWND_BOTTOM As IntPtr = mHWND_BOTTOM
         Dim X As IntPtr = 0
         Dim Y As IntPtr = 0
         Dim Width As IntPtr = 0
         Dim Height As IntPtr = 0
-        Dim flags As IntPtr = 3
+        Dim flags As IntPtr = mSWP_NOMOVE Or mSWP_NOSIZE
         Try
             Dim hProgramManagerHandle As IntPtr
             hProgramManagerHandle = FindWindow(Nothing, "Program Manager")
@@ -191,12 +191,12 @@ Module basWinAPI
 
     Public Sub pSetWindowPos2TopMost(ByVal hWnd As Long)
         Dim Res As IntPtr = 0
-        Dim HWND_TOPMOST As IntPtr = -1
+        Dim HWND_TOPMOST As IntPtr = mHWND_TOPMOST
         Dim X As IntPtr = 0
         Dim Y As IntPtr = 0
         Dim Width As IntPtr = 0
         Dim Height As IntPtr = 0
-        Dim flags As IntPtr = 3
+        Dim flags As IntPtr = mSWP_NOMOVE Or mSWP_NOSIZE
         Try
             Res = SetWindowPos(hWnd, HWND_TOPMOST, X, Y, Width, Height, flags)
         Catch ex As Exception
@@ -208,14 +208,14 @@ Module basWinAPI
 
     Public Sub pSetWindowPos2TopFocus(ByVal hWnd As Long)
         Dim Res As IntPtr = 0
-        Dim HWND_TOPMOST As IntPtr = 0
+        Dim HWND_TOP As IntPtr = mHWND_TOP
         Dim X As IntPtr = 0
         Dim Y As IntPtr = 0
         Dim Width As IntPtr = 0
         Dim Height As IntPtr = 0
-        Dim flags As IntPtr = 3
+        Dim flags As IntPtr = mSWP_NOMOVE Or mSWP_NOSIZE
         Try
-            Res = SetWindowPos(hWnd, HWND_TOPMOST, X, Y, Width, Height, flags)
+            Res = SetWindowPos(hWnd, HWND_TOP, X, Y, Width, Height, flags)
         Catch ex As Exception
 
         End Try

@@ -152,7 +152,6 @@ Public Class frmColor
         If basComm.pRetVal = basComm.eRetCode.failed Then GoTo EndExit
 
         Dim infMail As New basComm.pinfMail
-        Dim strMessageLog As String = ""
         infMail.SMTPServer = TxtSMTPAddr.Text.Trim
 
         infMail.SMTPUser = TxtSMTPUser.Text.Trim
@@ -364,8 +363,7 @@ EndExit:
     ''' </summary>
     Private Sub SetColor(ByVal objLabel As Label)
         Dim strMSG As String = "色設定情報保存に失敗しました."
-        Dim iGetSave As Integer = 0
-        basComm.pRetVal = basPcMoniter.pGetSaveColor(iGetSave, objLabel.BackColor, objLabel.ForeColor)
+        basComm.pRetVal = basPcMoniter.pGetSaveColor(basComm.eGetSave.eSave, objLabel.BackColor, objLabel.ForeColor)
         If basComm.pRetVal = basComm.eRetCode.ok Then
             basPcMoniter.pChangeData = True
             Me.Close()
@@ -378,7 +376,6 @@ EndExit:
     ''' </summary>
     Private Sub GetMailInfo()
         Dim infMail As New basComm.pinfMail
-        Dim strMessage As String = ""
         basComm.pRetVal = basPcMoniter.pGetSaveMailInfo(True, infMail)
         If basComm.pRetVal = basComm.eRetCode.failed Then Exit Sub
         lblSendOK.Visible = infMail.bolSendOK

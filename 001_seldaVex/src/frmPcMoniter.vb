@@ -73,7 +73,7 @@ Public Class frmPcMoniter
     ''' Starts as the default top for a form with no saved position; Load replaces it with the
     ''' form's base height.
     ''' </summary>
-    Private mHEIGHT_MIN As Integer = CInt(160)
+    Private mHEIGHT_MIN As Integer = 160
 
     '定数
     Private Const mMSG_SPACE As String = "space"
@@ -142,15 +142,14 @@ Public Class frmPcMoniter
 #Region "表示位置"
 
     'タイマーの間隔の設定
-    Dim mTIMER_INTERVAL_DEFAULT = 15000 '15秒
+    Dim mTIMER_INTERVAL_DEFAULT As Integer = 15000 '15秒
     ''' <summary>
-    ''' Declared without As, so these are Object and every use converts with CInt. MAX and CLICK are
-    ''' both 30 s. Once a click, drag or Cancel sets one of them, the timer does not go back to the
+    ''' MAX and CLICK are both 30 s. Once a click, drag or Cancel sets one of them, the timer does not go back to the
     ''' 15 s default.
     ''' </summary>
-    Dim mTIMER_INTERVAL_MAX = 30000 '30秒
-    Dim mTIMER_INTERVAL_CLICK = 30000 '30秒
-    Dim mTIMER_INTERVAL_MIN = 1000 '1秒
+    Dim mTIMER_INTERVAL_MAX As Integer = 30000 '30秒
+    Dim mTIMER_INTERVAL_CLICK As Integer = 30000 '30秒
+    Dim mTIMER_INTERVAL_MIN As Integer = 1000 '1秒
 
 #End Region
 
@@ -169,7 +168,7 @@ Public Class frmPcMoniter
     Private mFolerLogServer As String = "log" & mComputerName
 
 
-    Private Sub frmWallPaperPcInfo_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmPcMoniter_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' A second instance leaves the saved position and settings to the first one.
         If mbolDouble Then Return
 
@@ -191,7 +190,7 @@ Public Class frmPcMoniter
 
     End Sub
 
-    Private Sub frmWallPaperPcInfo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmPcMoniter_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.PanShoutDown.Visible = False
 
@@ -254,7 +253,7 @@ Public Class frmPcMoniter
         Me.objToolTip.SetToolTip(Me.lblOSversion, "OS : " & basComm.pGetOSVersionEX())
 
 
-        Me.lblCompName.Text = System.Environment.MachineName.ToString
+        Me.lblCompName.Text = System.Environment.MachineName
         Me.lblUserName.Text = System.Environment.UserName
         Me.lblIpAddress.Text = basSystemInfo.pGetIpAddress(basPcMoniter.pNicNameSelect)
         Me.lblOSversion.Text = basComm.pGetOSVersionEX()
@@ -283,7 +282,7 @@ Public Class frmPcMoniter
         Me.lblTime.Text = basComm.pGetSyetemUpTime()
 
         '短くしておかないと（最初の取得で失敗するのかの意識が強くなるため）
-        Me.objTimer.Interval = CInt(Me.mTIMER_INTERVAL_DEFAULT)
+        Me.objTimer.Interval = Me.mTIMER_INTERVAL_DEFAULT
 
         '前回から1を引いて指定
         '0からカウントしているので、実際値も-1
@@ -344,7 +343,7 @@ Public Class frmPcMoniter
     End Sub
 
 
-    Private Sub frmWallPaperPcInfo_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmPcMoniter_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         ' When this check returns True, the app quits before any setup.
         Dim boDomain = basComm.pNGDomainTOA(False)
@@ -469,7 +468,7 @@ Public Class frmPcMoniter
                 '最前面に
                 basWinAPI.pSetWindowPos2Low(CLng(Me.Handle), True)
 
-                Me.objTimer.Interval = CInt(Me.mTIMER_INTERVAL_MAX)
+                Me.objTimer.Interval = Me.mTIMER_INTERVAL_MAX
                 Me.mClickCompName = False
             Else
 
@@ -590,7 +589,6 @@ Public Class frmPcMoniter
     End Sub
 
     Private Sub cmdLock_Click(sender As Object, e As EventArgs) Handles cmdLock.Click
-        Dim s As String = "rundll32.exe user32.dll,LockWorkStation"
         '-----------------------------------------------------
         Try
             basComm.pRuncmd("rundll32.exe user32.dll,LockWorkStation")
@@ -615,7 +613,7 @@ Public Class frmPcMoniter
         If Not Me.mClickCompName Then
             Me.mClickCompName = True
             'Timperをシフト
-            Me.objTimer.Interval = CInt(Me.mTIMER_INTERVAL_CLICK)
+            Me.objTimer.Interval = Me.mTIMER_INTERVAL_CLICK
         End If
 
     End Sub
@@ -645,7 +643,7 @@ Public Class frmPcMoniter
         'プレスされた場合の処理
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             Me.mMousePoint = New Point(e.X, e.Y)
-            Me.objTimer.Interval = CInt(Me.mTIMER_INTERVAL_MAX)
+            Me.objTimer.Interval = Me.mTIMER_INTERVAL_MAX
         End If
 
     End Sub
@@ -663,7 +661,7 @@ Public Class frmPcMoniter
             basWinAPI.pSetWindowPos2TopFocus(CLng(Me.Handle))
 
             ' Dragging pushes the next tick 30 s out so collection does not interrupt the move.
-            Me.objTimer.Interval = CInt(Me.mTIMER_INTERVAL_CLICK)
+            Me.objTimer.Interval = Me.mTIMER_INTERVAL_CLICK
         End If
 
 
@@ -671,7 +669,7 @@ Public Class frmPcMoniter
 
     Private Sub CmdCancel_Click(sender As Object, e As EventArgs) Handles CmdCancel.Click
         Me.PanShoutDown.Visible = False
-        Me.objTimer.Interval = CInt(Me.mTIMER_INTERVAL_MAX)
+        Me.objTimer.Interval = Me.mTIMER_INTERVAL_MAX
 
     End Sub
 
@@ -787,7 +785,7 @@ Public Class frmPcMoniter
 
                 ' The countdown needs 1 s ticks. The interval stays at 1 s until Cancel sets it to
                 ' 30 s.
-                Me.objTimer.Interval = CInt(Me.mTIMER_INTERVAL_MIN)
+                Me.objTimer.Interval = Me.mTIMER_INTERVAL_MIN
                 ' The target is kept as text in the hidden lblTimeShoutDown; objTimer_Tick parses
                 ' it back.
                 Me.lblTimeShoutDown.Text = CStr(DateAdd(DateInterval.Minute,
@@ -799,7 +797,7 @@ Public Class frmPcMoniter
                                                 "HH:mm:ss")
 
                 ' Placeholder text. The first 1 s tick replaces it with the real count.
-                Me.lblTimeLast.Text = CStr(300) & "秒後"
+                Me.lblTimeLast.Text = "300秒後"
 
             End If
         End If
@@ -898,9 +896,9 @@ Public Class frmPcMoniter
     '備考           :
     '*************************************************************
     Private Sub CalcNextPcInfo()
-        Dim intItaval As Integer = 5 '5分で取得
+        Dim intInterval As Integer = 5 '5分で取得
         ' The PC info refresh is fixed at 5 minutes ahead: a call at 10:00:00 schedules 10:05:00.
-        Me.mdatNextPcInfo = DateAdd(DateInterval.Minute, CDbl(intItaval), Now)
+        Me.mdatNextPcInfo = DateAdd(DateInterval.Minute, intInterval, Now)
 
 
         'フォルダー取得時刻の仮表示
@@ -923,7 +921,7 @@ Public Class frmPcMoniter
         If bolAppFirst Then
             Me.mdatNextPutLog = Me.mdatNextPcInfo
         Else
-            Me.mdatNextPutLog = DateAdd(DateInterval.Minute, CDbl(intIntervalMin), Now)
+            Me.mdatNextPutLog = DateAdd(DateInterval.Minute, intIntervalMin, Now)
         End If
 
         'フォルダー取得時刻の仮表示
@@ -1102,7 +1100,7 @@ Public Class frmPcMoniter
             lblWorkSpace.TextAlign = Me.lblDrvSpaceC.TextAlign
             ' Rows stack from rTop. With lblDrvSpaceC at top 80, height 19 and a 3 px gap, the
             ' first extra row sits at 102 and the next at 124.
-            lblWorkSpace.Top = CInt(rTop + Me.lblDrvSpaceC.Height + intInterVal)
+            lblWorkSpace.Top = rTop + Me.lblDrvSpaceC.Height + intInterVal
             lblWorkSpace.Left = Me.lblDrvSpaceC.Left
             ' Bytes shown in GiB: 256,060,514,304 bytes shows as "238.5 GB".
             lblWorkSpace.Text = Format$(lngDrvSpace / 1024 ^ 3, "#,##0.0") & " GB"
@@ -1123,14 +1121,14 @@ Public Class frmPcMoniter
             lblWorkFree.Tag = Me.mMSG_ADD
             lblWorkFree.Font = Me.lblDrvFreeC.Font
             lblWorkFree.TextAlign = Me.lblDrvFreeC.TextAlign
-            lblWorkFree.Top = CInt(rTop + Me.lblDrvFreeC.Height + intInterVal)
+            lblWorkFree.Top = rTop + Me.lblDrvFreeC.Height + intInterVal
             lblWorkFree.Left = Me.lblDrvFreeC.Left
             lblWorkFree.Text = Format$(lngFreeSpace / 1024 ^ 3, "#,##0.0") & " GB"
             lblWorkFree.Visible = True
             Me.objToolTip.SetToolTip(lblWorkFree, lngFreeSpace.ToString)
             ' The bottom of this row plus the gap, 102 + 19 + 3 = 124. The form grows to it only
             ' past mHEIGHT_MIN.
-            intWkTop = CInt(lblWorkFree.Top + lblWorkFree.Height + intInterVal)
+            intWkTop = lblWorkFree.Top + lblWorkFree.Height + intInterVal
             Me.Controls.Add(lblWorkFree)
 
             '/////////////////////////////
@@ -1375,7 +1373,7 @@ Public Class frmPcMoniter
         Dim strDrvName As String = ""
         Dim lngDrvSpace As Long = 0
         ' The gap between rows is copied from the designer: 80 - (58 + 19) = 3 px.
-        Dim intInterVal As Integer = CInt(Me.lblDrvSpaceC.Top - (Me.lblMemory.Top + Me.lblMemory.Height))
+        Dim intInterVal As Integer = Me.lblDrvSpaceC.Top - (Me.lblMemory.Top + Me.lblMemory.Height)
 
         Dim intCount As Integer = 0 '
         Dim intTop As Integer = Me.lblDrvSpaceC.Top
@@ -1931,7 +1929,6 @@ L01:
     Public Function GetPerformance2CPUIdlePar() As Double
         Dim dblValue As Double = 0
         Dim intCnt As Integer = 0
-        Dim strError As String = ""
 
         ' The counter is created on first use, and the first NextValue primes it because a rate
         ' counter returns 0 on its first sample. If creation throws, mbolinfCpu stays False, 0 is
@@ -1945,7 +1942,6 @@ L01:
                 Me.minfCPU.NextValue()
                 Me.mbolinfCpu = True
             Catch ex As Exception
-                strError = ex.Message
                 Return 0
             End Try
         End If
@@ -2036,7 +2032,7 @@ L01:
         ' the drive rows already in place.
         SetMemoryDiskInfo()
         '/////////////////////////////////
-        Me.lblCompName.Text = System.Environment.MachineName.ToString
+        Me.lblCompName.Text = System.Environment.MachineName
 
 
         '------------------------
@@ -2065,7 +2061,6 @@ L01:
     End Sub
 
     Private Sub GetSaveFormControlSetting(eGetSave As basComm.eGetSave)
-        Dim intRes As basComm.eRetCode = basComm.eRetCode.failed
         Dim strPath As String = basFile.pAdd_PathFile(basFile.pGetPath2Galratec, basFile.pGetApp2RouteName())
         ' One settings file per form name and per logged-on user.
         Dim strFileName As String = Me.Name & "_" & basComm.pGetUserName & "_Setting.ini"
@@ -2076,7 +2071,6 @@ L01:
         Dim dblData As Double = 0
         Dim bolData As Boolean = False
         Dim rgb As System.Drawing.Color = Nothing
-        Dim intCount As Integer = 0
         '-----------------------------------------------------
 
 
@@ -2172,9 +2166,6 @@ L01:
                     pSetToolTipCmdLotOut()
 
 
-                    If intCount = 2 Then
-                        intRes = basComm.eRetCode.ok
-                    End If
 
 
                 Catch ex As Exception
@@ -2213,8 +2204,6 @@ L01:
                 ' than the raw text.
                 obj.WriteLine("TXT_INTERVAL_MIN:" & CStr(basComm.pIn2Number(Me.txtLogIntervalMin.Text)))
                 obj.WriteLine("TXT_DEL_NUM:" & CStr(basComm.pIn2Number(Me.txtDelNumDay.Text)))
-
-                intRes = basComm.eRetCode.ok
 
             Catch ex As Exception
             Finally
@@ -2261,8 +2250,8 @@ L01:
         'データー情報
         'メモリー
         '   Drive Memory NIC
-        Dim ctl As Control = New Control
-        Dim lblWkWk As Label = New Label
+        Dim ctl As Control = Nothing
+        Dim lblWork As Label = Nothing
         Dim infLable As New List(Of Label)
 
         Dim infDrive As minfDrive = Nothing
@@ -2272,8 +2261,8 @@ L01:
 
         Dim strFreeCheck = ""
         Dim strDrv As String = ""
-        Dim dblSpace As Long = 0
-        Dim dblFree As Long = 0
+        Dim lngSpace As Long = 0
+        Dim lngFree As Long = 0
         Dim bolSend As Boolean = False
 
         '/////////////////
@@ -2317,12 +2306,12 @@ L01:
             strText &= vbTab & datNow.ToString("yyyy/MM/dd HH:mm:ss")
             ' The log copies the display labels: "16,384 MB" becomes 16384. Changing those label
             ' formats changes the log.
-            strText &= vbTab & Me.lblMemoryFree.Text.Trim.ToString.Replace("MB", "").Replace(",", "")
-            strText &= vbTab & Me.lblMemory.Text.Trim.ToString.Replace("MB", "").Replace(",", "")
-            strText &= vbTab & Me.lblACPU.Text.ToString.Replace("%", "").Trim
-            strText &= vbTab & Me.lblADisk.Text.ToString.Replace("%", "").Trim
-            strText &= vbTab & Me.lblSend.Text.ToString.Trim
-            strText &= vbTab & Me.lblReceived.Text.ToString.Trim
+            strText &= vbTab & Me.lblMemoryFree.Text.Trim.Replace("MB", "").Replace(",", "")
+            strText &= vbTab & Me.lblMemory.Text.Trim.Replace("MB", "").Replace(",", "")
+            strText &= vbTab & Me.lblACPU.Text.Replace("%", "").Trim
+            strText &= vbTab & Me.lblADisk.Text.Replace("%", "").Trim
+            strText &= vbTab & Me.lblSend.Text.Trim
+            strText &= vbTab & Me.lblReceived.Text.Trim
 
             objStreamWriter.WriteLine(strText)
 
@@ -2344,10 +2333,10 @@ L01:
                     ' The disk block is written only when mailing is on and pGetSaveMailInfo has
                     ' set bolSendOK. Otherwise the file holds memory info only and is not mailed.
                     If ctl.GetType().Name.ToLower = "label" Then
-                        lblWkWk = CType(ctl, Label)
-                        If lblWkWk.Name.ToLower.IndexOf("lbldrv") = -1 Then
+                        lblWork = CType(ctl, Label)
+                        If lblWork.Name.ToLower.IndexOf("lbldrv") = -1 Then
                         Else
-                            infLable.Add(lblWkWk)
+                            infLable.Add(lblWork)
 
                         End If
 
@@ -2361,23 +2350,23 @@ L01:
                     '-----------------------
                     'ドライブ情報を先に設定
                     For intI = 0 To infLable.Count - 1
-                        lblWkWk = infLable(intI)
+                        lblWork = infLable(intI)
 
                         '-----------------------
-                        dblSpace = -1
-                        dblFree = -1
+                        lngSpace = -1
+                        lngFree = -1
                         bolExists = False
-                        strNameCheck = lblWkWk.Name.ToLower
+                        strNameCheck = lblWork.Name.ToLower
                         ' The drive letter is the last character of the label name. "free" or
                         ' "space" in the name decides which field the tooltip number fills. The
                         ' plain letter label matches neither and only registers the letter.
-                        strDrv = strNameCheck.Substring(lblWkWk.Name.Length - 1, 1).ToUpper
+                        strDrv = strNameCheck.Substring(lblWork.Name.Length - 1, 1).ToUpper
                         '-----------------------
                         If strNameCheck.IndexOf(Me.mMSG_FREE) > -1 Then
                             '空き容量
-                            dblFree = CLng(basComm.pIn2Number(objToolTip.GetToolTip(lblWkWk)))
+                            lngFree = CLng(basComm.pIn2Number(objToolTip.GetToolTip(lblWork)))
                         ElseIf strNameCheck.IndexOf(Me.mMSG_SPACE) > -1 Then
-                            dblSpace = CLng(basComm.pIn2Number(objToolTip.GetToolTip(lblWkWk)))
+                            lngSpace = CLng(basComm.pIn2Number(objToolTip.GetToolTip(lblWork)))
                         Else
                         End If
 
@@ -2391,17 +2380,17 @@ L01:
                             For intJ = 0 To lstDrive.Count - 1
                                 infDrive = lstDrive(intJ)
                                 If infDrive.strName = strDrv Then
-                                    If dblFree = -1 Then
+                                    If lngFree = -1 Then
                                         '-----------------------
                                     Else
                                         ' dblSizeUsed receives the free-space figure, and that is
                                         ' the column written under DRIVE_USED.
-                                        infDrive.dblSizeUsed = dblFree
+                                        infDrive.dblSizeUsed = lngFree
                                     End If
-                                    If dblSpace = -1 Then
+                                    If lngSpace = -1 Then
                                         '-----------------------
                                     Else
-                                        infDrive.dblSizeSpace = dblSpace
+                                        infDrive.dblSizeSpace = lngSpace
                                     End If
                                     lstDrive(intJ) = infDrive
 
@@ -2420,15 +2409,15 @@ L01:
                             infDrive.dblSizeSpace = 0
 
 
-                            If dblFree = -1 Then
+                            If lngFree = -1 Then
                                 '-----------------------
                             Else
-                                infDrive.dblSizeUsed = dblFree
+                                infDrive.dblSizeUsed = lngFree
                             End If
-                            If dblSpace = -1 Then
+                            If lngSpace = -1 Then
                                 '-----------------------
                             Else
-                                infDrive.dblSizeSpace = dblSpace
+                                infDrive.dblSizeSpace = lngSpace
                             End If
 
 
@@ -2529,7 +2518,7 @@ L01:
 
         ' The cutoff is the yyyyMM of now minus intMonth months, as a number. With 12, the folder
         ' from exactly twelve months back stays and older ones are deleted.
-        lngYYYYMM = CLng(basComm.pIn2Number(Format$(DateAdd(DateInterval.Month, CDbl(0 - intMonth), Now), "yyyyMM")))
+        lngYYYYMM = CLng(basComm.pIn2Number(Format$(DateAdd(DateInterval.Month, -intMonth, Now), "yyyyMM")))
 
         Dim intI As Integer = 0
         Dim lngDayOrg As Long = 0
