@@ -671,7 +671,7 @@ Module basComm
                     Return True
                 ElseIf strChk = vbNullString Then
                     Return True
-                ElseIf CType(strChk, String) Is String.Empty Then
+                ElseIf strChk Is String.Empty Then
                     Return True
                 ElseIf IsDate(strChk) Then
                     ' Date text is treated as data before the blank check, and it never counts as
@@ -1655,7 +1655,7 @@ Module basComm
     Public Function pInDateHosei2String(ByVal strDateNum As String) As String
         Dim bolWork As Boolean = False
         Dim intLoc As Integer = 0
-        Dim intStos As Integer = 0
+        Dim intSlashPos As Integer = 0
         Dim strWork As String = ""
 
         pInDateHosei2String = strDateNum
@@ -1712,8 +1712,8 @@ Module basComm
                     '月日
                     pInDateHosei2String = Now.ToString("yyyy") & "/" & strDateNum
                 Else
-                    intStos = strDateNum.IndexOf("/")   'スラッシュの位置
-                    strWork = strDateNum.Substring(0, intStos)
+                    intSlashPos = strDateNum.IndexOf("/")   'スラッシュの位置
+                    strWork = strDateNum.Substring(0, intSlashPos)
                     Select Case strWork.Length
                         Case 2
                             ' A two-digit year gets "20" and a three-digit year gets "2":
@@ -2035,7 +2035,6 @@ Module basComm
                                     ByRef rUser As String, _
                                     ByRef rPass As String, ByRef rConn As String, _
                                     ByRef rMsg As String) As eRetCode
-        Dim bolError As Boolean
         Dim strSpl(0) As String
         rUser = ""
         rPass = ""
@@ -2421,7 +2420,6 @@ Module basComm
         Try
             Dim strWork As String = "WinNT://" & strDomainName & "/" & pGetUserName()
             Dim myUser As System.DirectoryServices.DirectoryEntry
-            Dim myHost As String
             myUser = New System.DirectoryServices.DirectoryEntry(strWork)
             pGetUserNameFullJP = myUser.Properties("FullName").Value.ToString
         Catch ex As Exception

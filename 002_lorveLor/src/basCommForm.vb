@@ -629,7 +629,7 @@ PP_ADD:
         Dim lngB As Integer = 0
         Dim infA() As pinfChkData = Nothing
         Dim infB() As pinfChkData = Nothing
-        Dim intEaz As Integer = 0
+        Dim intCountA As Integer = 0
         Dim intCntFind As Integer = 0
 
         If objLstFrom.Items.Count <> objLstTo.Items.Count Then
@@ -655,7 +655,7 @@ PP_ADD:
         Next
 
         'A to B ------------------------------------------------------------------------------------------------
-        intEaz = infA.Length
+        intCountA = infA.Length
 
         ' Order-independent comparison: each B entry can be matched once. A = {x, x, y} and B =
         ' {x, y, y} match only 2 of 3 and return failed.
@@ -675,7 +675,7 @@ PP_ADD:
         Next
         '-------------------------------------------------------------------------------------------------------
 
-        If intCntFind = intEaz Then
+        If intCntFind = intCountA Then
         Else
             lngRtn = eRetCode.failed
         End If

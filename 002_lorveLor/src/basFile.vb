@@ -377,7 +377,7 @@ Module basFile
     If InStr(LCase(strPath), "file:\") = 1 Then
       strPath = Mid(strPath, 7)
       ' A bare drive such as "C:" gets its backslash back so it names the drive root, "C:\".
-      If Right(strPath, CInt("1")) = ":" Then strPath = strPath & "\"
+      If Right(strPath, 1) = ":" Then strPath = strPath & "\"
       ' A result without a colon is taken as a share path, such as "server\share", and gets a
       ' leading "\\".
       If strPath.IndexOf(":") > -1 Then
@@ -1137,7 +1137,6 @@ Module basFile
   Public Function pGetPath2FileCount(ByVal strPath As String,
                                      ByVal strExtend As String, ByVal bolSubFolder As Boolean) As Long
     Dim lngcount As Long = 0
-    Dim varFilename As String
     Dim FileList() As String = Nothing
     Dim strWork As String = ""
 

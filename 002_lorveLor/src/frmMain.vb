@@ -236,8 +236,8 @@ Public Class frmMain
     End Sub
 
     Private Sub cmdMin_Click(sender As Object, e As EventArgs) Handles cmdMin.Click
-        Me.Width = mFORM_W + COL_FILE_FULL   'ステータスバー表示時
-        Me.Height = mFORM_H + COL_FILE_FULL   'ステータスバー表示時
+        Me.Width = mFORM_W + 10   'ステータスバー表示時
+        Me.Height = mFORM_H + 10   'ステータスバー表示時
     End Sub
 
     Private Sub cmdCreateDeskTop_Click(sender As Object, e As EventArgs) Handles cmdCreateDeskTop.Click
@@ -498,7 +498,7 @@ NEXT_RECODE:
             objGrid.Rows.Add(copyRow)
             intRowNo = objGrid.Rows.Count - 1 '新しいRow
             objGrid(COL_NO, intRowNo).Value = objGrid.Rows.Count
-            objGrid.CurrentCell = objGrid.Rows(intRowNo).Cells(0)
+            objGrid.CurrentCell = objGrid.Rows(intRowNo).Cells(COL_NO)
 
             'オブジェクト初期化
             objGrid(COL_FILE_FULL, intRowNo).Value = ""
@@ -518,7 +518,6 @@ NEXT_RECODE:
         Dim strMsg As String = ""
         Dim msgResult As MsgBoxResult = MsgBoxResult.No
         Dim index As Integer
-        Dim strHostNm As String = ""
 
         If objGrid.RowCount = 0 Then Exit Sub
         Try
@@ -544,7 +543,7 @@ NEXT_RECODE:
                 Else
                     index = objGrid.Rows.Count - 1
                     objGrid(COL_NO, index).Value = objGrid.Rows.Count
-                    objGrid.CurrentCell = objGrid.Rows(index).Cells(0)
+                    objGrid.CurrentCell = objGrid.Rows(index).Cells(COL_NO)
                 End If
             End If
         Catch ex As Exception
@@ -608,11 +607,8 @@ NEXT_RECODE:
         Dim cStreamW As System.IO.StreamWriter
         Dim strLine As String = ""
         Dim intP As Integer = 0
-        Dim intNo As Double = 0
         Dim strKey As String = ""
         Dim strWork As String = ""
-        Dim intNum As Double = 0
-        Dim bolTrue As Boolean = False
 
         strFullName = pAdd_PathFile(strPath, pGetApp2RouteExecuteName() & "_" & Me.Name & ".ini")
         If bolGet = eGetSave.eGet Then
@@ -631,12 +627,6 @@ NEXT_RECODE:
                         If intP > 0 Then
                             strKey = Mid(strLine, 1, intP)
                             strWork = Mid(strLine, intP + 1)
-                            If UCase(strWork) = "TRUE" Then
-                                bolTrue = True
-                            Else
-                                bolTrue = False
-                            End If
-                            intNum = pIn2Number(strWork)
 
                             Select Case strKey
                                 Case "FILE_FULLL_VNC:"
@@ -686,11 +676,11 @@ NEXT_RECODE:
     Private Sub GridIni()
         Dim strWork As String = "W"
         Dim g As Graphics
-        Dim intColWidth As Integer = COL_FILE_FULL
+        Dim intFontSize As Integer = 10
         Dim bolEnabled As Boolean = False
         Dim strSort As String = ""
 
-        If intColWidth = 0 Then intColWidth = 9
+        If intFontSize = 0 Then intFontSize = 9
         'フォームのGraphicsオブジェクトを取得  
         g = Me.CreateGraphics
         If mbolGridEventsIni = True Then Exit Sub
@@ -714,7 +704,7 @@ NEXT_RECODE:
         objGrid.RowCount = 0     'グリッドの行数を設定
         objGrid.MultiSelect = False
 
-        objGrid.Font = New System.Drawing.Font(cmbFont.Text, intColWidth, FontStyle.Regular)
+        objGrid.Font = New System.Drawing.Font(cmbFont.Text, intFontSize, FontStyle.Regular)
         objGrid.EnableHeadersVisualStyles = False
 
         objGrid.ColumnHeadersDefaultCellStyle.BackColor = Me.BackColor
@@ -784,7 +774,7 @@ NEXT_RECODE:
             End With
         Next
 
-        objGrid.Columns(2).Frozen = True
+        objGrid.Columns(COL_HOST_NM).Frozen = True
 
         '画面再描画
         pDoevents()
@@ -800,7 +790,6 @@ NEXT_RECODE:
     Private Function GetHostInfoList(bolAddWherePlace As Boolean) As eGetSave
         '=========================================================================================
         Dim _RetCode As eRetCode = eRetCode.failed
-        Dim _strMsg As String = ""       'メッセージ
         Dim _strPath As String = pGetPathAppPathSetting()
         Dim s() As String = Nothing
         Dim intRowNo As Integer = 0
@@ -813,7 +802,6 @@ NEXT_RECODE:
         Dim intNum As Double = 0
         Dim bolTrue As Boolean = False
         Dim intLenKugi As Integer = Len(mKEY_KUGI)
-        Dim bolStart As Boolean = False
         Dim strPlaceNm() As String = Nothing
         '並び変え用
         Dim lstPlacePlace As New List(Of String)
@@ -843,7 +831,6 @@ NEXT_RECODE:
                 Try
                     cStream = New System.IO.StreamReader(s(ii), System.Text.Encoding.GetEncoding("Shift-JIS"))
                     bolOpen = True
-                    bolStart = False
                     Do
                         strLine = cStream.ReadLine()
                         If IsNothing(strLine) Then
@@ -1055,12 +1042,12 @@ NEXT_STEP:
             cStreamW.WriteLine(mKEY_IPADDRESS & _
                                pIn2String(txtIpAddress.Text.Trim.ToUpper, False, "", False))
             cStreamW.WriteLine(mKEY_USER & _
-                               pIn2String(txtUser.Text.Trim.ToString, False, "", False))
+                               pIn2String(txtUser.Text.Trim, False, "", False))
             cStreamW.WriteLine(mKEY_SCREEN_W & _
-                               pIn2Number(txtRDPW.Text.Trim.ToString))
+                               pIn2Number(txtRDPW.Text.Trim))
             cStreamW.WriteLine("")
             cStreamW.WriteLine(mKEY_SCREEN_H & _
-                               pIn2Number(txtRDPH.Text.Trim.ToString))
+                               pIn2Number(txtRDPH.Text.Trim))
             cStreamW.WriteLine(mKEY_COLOR_FORE & _
                                pConvertColor2Num(lblColor.ForeColor))
             cStreamW.WriteLine(mKEY_COLOR_BACK & _
@@ -1136,19 +1123,19 @@ NEXT_STEP:
             Dim strNmBasePath As String = ""
             Dim strFileFullName As String = ""
             Dim strNm As String = ""
-            Dim strMoveBaoPath As String = ""
+            Dim strMoveBackUpPath As String = ""
             Dim strMoveFileFullName As String = ""
 
 
             strNmBasePath = pGetPathAppPathSetting()
             strFileFullName = pIn2String(objGrid(COL_FILE_FULL, intRowNo).Value, False, "", False)
             strNm = ""
-            strMoveBaoPath = pAdd_PathFileNet(strNmBasePath, "BackUp")
+            strMoveBackUpPath = pAdd_PathFileNet(strNmBasePath, "BackUp")
             strMoveFileFullName = ""
 
             '-----------------------------------------------------------------------------------------
             'フォルダ作成---------------------------------------------------
-            pCreateFolder(strMoveBaoPath)
+            pCreateFolder(strMoveBackUpPath)
 
             'ファイル名の取得
             If strFileFullName.Length = 0 Then
@@ -1157,7 +1144,7 @@ NEXT_STEP:
             Else
                 strNm = pGetFilePathName2FileNameNet(strFileFullName)
             End If
-            strMoveFileFullName = pAdd_PathFileNet(strMoveBaoPath, strNm)
+            strMoveFileFullName = pAdd_PathFileNet(strMoveBackUpPath, strNm)
 
             '-----------------------------------------------------------------------------------------
             'Backupにある場合は削除
@@ -1269,8 +1256,7 @@ NEXT_STEP:
         If strVNC.Length > 0 Then
             'VNC
             Try
-                Dim p As System.Diagnostics.Process = _
-            System.Diagnostics.Process.Start(strFileVNC, strIpAddress)
+                System.Diagnostics.Process.Start(strFileVNC, strIpAddress)
             Catch ex As Exception
             End Try
         Else
@@ -1308,8 +1294,7 @@ NEXT_STEP:
                         pCmd.WaitForExit()
                     End Using
                 End If
-                Dim p As System.Diagnostics.Process = _
-                    System.Diagnostics.Process.Start("mstsc", strArguments)
+                System.Diagnostics.Process.Start("mstsc", strArguments)
             Catch ex As Exception
             End Try
         End If
