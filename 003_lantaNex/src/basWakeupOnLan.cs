@@ -1,7 +1,6 @@
 using System;
 using System.Diagnostics;
 using System.Net;
-using System.Net.Mail;
 using System.Net.NetworkInformation;
 using System.Net.Sockets;
 using Microsoft.VisualBasic;
@@ -46,7 +45,7 @@ namespace lantaNex
                 Console.WriteLine("引数は、下記の通り");
                 Console.WriteLine(strMessage);
                          
-            }else if(Conversions.ToDouble(CmdLine[1].IndexOf("/MAC:").ToString().ToUpper()) > -1 & CmdLine.Length == 2) {
+            }else if(CmdLine[1].IndexOf("/MAC:") > -1 && CmdLine.Length == 2) {
                 Console.Clear();
                 strMAC=CmdLine[1].Replace("/MAC:","");
                 Console.WriteLine("MAC:" + strMAC);
@@ -55,7 +54,7 @@ namespace lantaNex
                     pWakeUp(strMAC, My.MySettings.Default.WakeUpNetwork);
                     Console.WriteLine("WakeUp Send Count:" + N.ToString());
                     Thread.Sleep(500);
-                    N=checked(N + 1);
+                    N++;
                 }while(N <= 5);
             }else {
                 Console.WriteLine("引数が不正です.");
@@ -67,7 +66,7 @@ namespace lantaNex
         // Convert MAC address - regardless of format - to its six bytes
         private static byte[] GetMac(string mac) {
             int N;
-            byte[] strINFO=new byte[6];
+            byte[] bytMac=new byte[6];
             string strMac2;
             strMac2 = Strings.Replace(mac, " ", "");
             strMac2 = Strings.Replace(strMac2, ":", "");
@@ -75,10 +74,10 @@ namespace lantaNex
             N=0;
             do{
 
-                strINFO[N] = Conversions.ToByte("&H" + Microsoft.VisualBasic.Strings.Mid(strMac2, checked(((N * 2) + 1)), 2));
-                N=checked(N + 1);
+                bytMac[N] = Conversions.ToByte("&H" + Strings.Mid(strMac2, N * 2 + 1, 2));
+                N++;
             }while(N <= 5);
-            return strINFO;
+            return bytMac;
         }
 
         public static void pWakeUp(string mac, string network = "255.255.255.255", int udpPort = 9, int ttl = 128) {
@@ -87,14 +86,14 @@ namespace lantaNex
             byte[] packet = new byte[1 * 6 + 16 * 6];
             int N;
             int m;
-            byte[] strMac;
+            byte[] bytMac;
             try{
-                strMac = GetMac(mac);
+                bytMac = GetMac(mac);
                 for(N = 0; N <= 5; N++)
                     packet[N] = 0xff;
                 for(N = 1; N <= 16; N++) {
                     for(m = 0; m <= 5; m++)
-                        packet[N * 6 + m] = strMac[m];
+                        packet[N * 6 + m] = bytMac[m];
                 }
                 foreach(NetworkInterface thisInterface in interfaces) {
                     if(!thisInterface.Supports(NetworkInterfaceComponent.IPv4))
@@ -102,8 +101,8 @@ namespace lantaNex
                     UnicastIPAddressInformationCollection clientIp = thisInterface.GetIPProperties().UnicastAddresses;
                     foreach(UnicastIPAddressInformation ipInformation in clientIp) {
                         if(ipInformation.Address.AddressFamily == AddressFamily.InterNetwork) {
-                            endPoint = new IPEndPoint(IPAddress.Parse(ipInformation.Address.ToString()), udpPort);
-                            System.Diagnostics.Debug.WriteLine("Interface: " + endPoint.ToString());
+                            endPoint = new IPEndPoint(ipInformation.Address, udpPort);
+                            Debug.WriteLine("Interface: " + endPoint.ToString());
                             try {
                                 udpClient = new UdpClient();
                                 udpClient.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, true);
@@ -115,7 +114,7 @@ namespace lantaNex
                                 udpClient.Ttl = checked((short)ttl);
                                 udpClient.Send(packet, packet.Length);
                             }
-                            catch (Exception ex) {
+                            catch (Exception) {
                                 //省略
                             }
                         }
