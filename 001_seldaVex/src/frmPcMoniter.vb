@@ -144,8 +144,8 @@ Public Class frmPcMoniter
     'タイマーの間隔の設定
     Dim mTIMER_INTERVAL_DEFAULT As Integer = 15000 '15秒
     ''' <summary>
-    ''' MAX and CLICK are both 30 s. Once a click, drag or Cancel sets one of them, the timer does not go back to the
-    ''' 15 s default.
+    ''' MAX and CLICK are both 30 s. Once a click, drag or Cancel sets one of them, the timer does
+    ''' not go back to the 15 s default.
     ''' </summary>
     Dim mTIMER_INTERVAL_MAX As Integer = 30000 '30秒
     Dim mTIMER_INTERVAL_CLICK As Integer = 30000 '30秒
